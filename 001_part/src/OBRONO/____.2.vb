@@ -215,6 +215,7 @@ Partial Public Class 试卷打印
     Private Sub 画_Auto(ByVal QB As Integer)
         My一页参数 = New Yu.Int集
         For i = 1 To MY一页N题
+            If i - 1 + QB > My题.Zs Then Exit For
             My一页参数.添加(My题.GetH(i - 1 + QB))
         Next
     End Sub

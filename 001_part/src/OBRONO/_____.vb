@@ -19,6 +19,9 @@ Public Class 一个参考图
     ''' <summary>
     ''' Only the count of ko entries is reset; 劫X and 劫Y keep their values.
     ''' </summary>
+    Public Sub New()
+        Init()
+    End Sub
     Sub Init() '用空子填充
         Dim x As Integer
         Dim y As Integer

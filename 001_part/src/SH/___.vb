@@ -772,6 +772,18 @@ Public Class 死活题
         If Is解答Ok() = False Then Return "解答有错误"
         Return "ok"
     End Function
+    ''' <summary>
+    ''' The problem as a 19-line diagram from (1,1) to the extent of its stones and answers; with
+    ''' 含解答 the moves of answer 1 are numbered on it.
+    ''' </summary>
+    Public Function Get参考图(ByVal 含解答 As Boolean) As 佳弈作业打印.OBRONO.一个参考图
+        Dim Tu As New 佳弈作业打印.OBRONO.一个参考图
+        ' An answer number past the last one gives the bare problem.
+        返回题加解答(If(含解答, 1, 解答zs + 1), Tu.Kgg)
+        Tu.起步P = New Point(1, 1)
+        Tu.结束P = New Point(自动判别大小_横(), 自动判别大小_竖())
+        Return Tu
+    End Function
     Public Sub 返回题加解答(ByRef h As Integer, ByRef Backg(,) As Integer)
         '把 : h的解答复制到：Backg(,)
         For X As Integer = 1 To 19

@@ -1,5 +1,5 @@
 Namespace Yu
-Module Str
+Public Module Str
     Public Sub Byte数组中填入Int(ByVal BB() As Byte, ByVal Int As Integer, ByVal Start As Integer)
         ' Each part is stored in one byte, so Int \ 254 above 255 throws on the conversion. 1000
         ' is stored as 3, 238, and 3 * 254 + 238 = 1000.
