@@ -32,7 +32,7 @@ Module 测试环境
         End Using
         ' cups-pdf writes the file a little after the job is handed over.
         Dim Neu As String() = {}
-        For i = 1 To 60
+        For i = 1 To 240
             Neu = IO.Directory.GetFiles(PdfDir).Where(Function(F) Not Before.Contains(F)).ToArray()
             If Neu.Length > 0 Then
                 Threading.Thread.Sleep(1000)
@@ -54,15 +54,4 @@ Module 测试环境
         End Using
     End Function
 
-    Function PDF文字(ByVal F As String) As String
-        Dim P As New Diagnostics.ProcessStartInfo("pdftotext", """" & F & """ -")
-        P.UseShellExecute = False
-        P.RedirectStandardOutput = True
-        P.StandardOutputEncoding = Text.Encoding.UTF8
-        Using Pr = Diagnostics.Process.Start(P)
-            Dim S As String = Pr.StandardOutput.ReadToEnd()
-            Pr.WaitForExit()
-            Return S
-        End Using
-    End Function
 End Module

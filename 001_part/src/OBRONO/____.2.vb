@@ -198,8 +198,10 @@ Partial Public Class 试卷打印
             Exit Sub
         End If
         画_Auto(QB)
-        打印一页(e, DyYe)
-        打印广告(e.Graphics)
+        Dim 页 As New Yu.打印页(e)
+        打印一页(页.Pe, DyYe)
+        打印广告(页.Pe.Graphics)
+        页.输出(e)
 
 
         DyYe += 1
@@ -424,8 +426,10 @@ Partial Public Class 试卷打印
 
     End Function
     Private Function 返回题型(ByVal H As Integer, ByVal S As String) As String
-        If S = "A" Or S = "B" Then
+        If S = "A" Then
             Return CStr(Amain.MyQj.当前死活库.Get题型(H))
+        ElseIf S = "B" Then
+            Return CStr(Amain.MyQj.自定义死活库.Get题型(H))
         Else
             Return 0
         End If

@@ -484,7 +484,7 @@ Public Class 死活题
     End Function
     Private Sub 字节ToMe(ByVal J As 字节死活_112)
         '*******************************************************
-        Dim 难度提示 As Integer = 解压X(J.难度提示, 10)
+        Dim 难度提示 As Integer = 解压Y(J.难度提示, 15)
         难度 = 解压Y(J.难度提示, 10) + 1
         提示 = 提示由数字转汉字(CStr(难度提示))
 
@@ -593,7 +593,7 @@ Public Class 死活题
             Case "基础题：黑先最佳着手"
                 Return 9
             Case Else
-                Return ""
+                Return 0
         End Select
     End Function
     Public Function 自动判别大小_横() As Integer

@@ -331,8 +331,8 @@ Public Class 死活库
     End Function
 
     ''' <summary>
-    ''' 难度提示 packs several values. The hint is 难度提示 \ 15, 难度j is 难度提示 Mod 15, and the difficulty is
-    ''' 难度提示 \ 10 + 1. For example, 47 gives hint 3, 难度j 2 and difficulty 5.
+    ''' 难度提示 packs several values. The hint is 难度提示 \ 15 and 难度j is 难度提示 Mod 15; the difficulty and
+    ''' the type are kept whole in JD69 and JD70. For example, 47 gives hint 3 and 难度j 2.
     ''' </summary>
     Function Get提示(ByVal H As Integer) As Integer
         Return 解压Y(题J(H).难度提示, 15)
@@ -341,10 +341,10 @@ Public Class 死活库
         Return 解压X(题J(H).难度提示, 15)
     End Function
     Function Get难度(ByVal H As Integer) As Integer
-        Return 解压Y(题J(H).难度提示, 10) + 1
+        Return 题J(H).JD69
     End Function
     Function Get题型(ByVal H As Integer) As Integer
-        Return 题J(H).题型
+        Return 题J(H).JD70
     End Function
     Sub meTO辅助()
         Dim Nd As Integer, Ts As Integer, Tx As Integer, yyy As String
