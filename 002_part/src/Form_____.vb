@@ -4,21 +4,21 @@ Partial Public Class Form打印模拟
     Private MyMaxP As Point
     Private Startp As Point
     Private My当前参数 As OBRONO.模拟位置
-    Private My参数() As OBRONO.模拟位置
+    Private My参数(12) As OBRONO.模拟位置
     Private My参数Zs As Integer
-    Private My题 As Meltafen.Yu数串类.Int集
-    Private MyList集 As Meltafen.Yu数串类.串集
+    Private My题 As New 围棋题目.Yu.Int集
+    Private MyList集 As 佳弈作业打印.Yu.串集
     Private DyYe As Integer  '第几页
     Private Is修改 As Boolean
-    Private My左边距 As Integer
-    Private My上边距 As Integer
-    Private My横间距 As Integer
-    Private My竖间距 As Integer
+    Private My左边距 As Integer = 80
+    Private My上边距 As Integer = 80
+    Private My横间距 As Integer = 60
+    Private My竖间距 As Integer = 60
 
     Private My打印几页 As Integer
     Private My第n页 As Integer
-    Private MyYP As Point   '横着，竖着
-    Private WithEvents My打印机 As PrintDocument
+    Private MyYP As New Point(2, 3)   '横着，竖着
+    Private WithEvents My打印机 As New PrintDocument
     '打印
     Private Function Get本页起步题数() As Integer
         ' Page n starts at (n-1)*X*Y+1: page 3 of a 3*4 layout starts at problem 25.
@@ -85,8 +85,8 @@ Partial Public Class Form打印模拟
         ' The form is wide enough for the printer-size preview plus Panel2 and a 100-pixel gap,
         ' and spans the full screen height.
         Me.Width = Amain.MyQjF.打印机Size.X + Panel2.Width + 100
-        Me.Height = Meltafen.YuClass.全局变量Screen.Y
-        Me.Left = ((Meltafen.YuClass.全局变量Screen.X - Me.Width) / 2)
+        Me.Height = 围棋题目.Yu.YuClass.全局变量Screen.Y
+        Me.Left = ((围棋题目.Yu.YuClass.全局变量Screen.X - Me.Width) / 2)
         Me.Top = 0
         With Panel1
             .Location = New Point(Panel2.Width + 100, 0)
@@ -325,7 +325,7 @@ Partial Public Class Form打印模拟
         If My题.Zs < MZs Then MZs = My题.Zs
         Dim Int格X, Int格Y As Integer
         Int格X = 0 : Int格Y = 0
-        Dim PP As Meltafen.PSingLe
+        Dim PP As 佳弈作业打印.Yu.PSingLe
         For Ti = 1 To MZs
             Ti题 = New SH.死活题(Amain.MyQj.当前死活库.题J(My题.GetH(Ti)))
             Ti图 = Ti题.Get参考图()

@@ -15,9 +15,9 @@ Structure 全局辅助
     ''' </summary>
     Dim 广告标注 As String
     Dim 版本 As Integer
-    Dim 版本日期 As 死活题打印.Yu.YuClass.日期
+    Dim 版本日期 As 佳弈作业打印.Yu.日期
     Dim Is小字体 As Boolean
-    Dim 当前日期 As 死活题打印.Yu.YuClass.日期
+    Dim 当前日期 As 佳弈作业打印.Yu.日期
     ''' <summary>
     ''' Page size used by the print code. The footer and page number are placed from Y and centered
     ''' on X.

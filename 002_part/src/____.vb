@@ -11,6 +11,36 @@ Module Amain
     Public MyQjF As 全局辅助
     Public MyQjC As New 传递信息
 
+    ''' <summary>
+    ''' Opens the sample library beside the program. A first value below 1 on the command line
+    ''' (or none) shows the preview window; problem numbers print one page at once. The pass file
+    ''' brings the pages allowed and takes back the pages printed.
+    ''' </summary>
+    Sub Main()
+        MyQj.MePath = My.Application.Info.DirectoryPath
+        MyQj.当前死活库 = New SH.死活库(MyQj.MePath + "\死活题.sh")
+        MyQj.类型串集 = New SH.题型
+        MyQj.类型串集.初始化()
+        MyQj.当前库检索 = New SH.库检索
+        MyQj.当前库检索.初始化(MyQj.当前死活库)
+        Dim Ps As Drawing.Printing.PaperSize = New Drawing.Printing.PrintDocument().DefaultPageSettings.PaperSize
+        MyQjF.打印机Size = New Point(Ps.Width, Ps.Height)
+        MyQjF.广告标注 = "佳弈死活题打印程序"
+        MyQjF.Is小字体 = False
+        围棋题目.Yu.YuClass.全局变量Screen = New Point(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
+
+        Dim F As String = MyQj.MePath + "\传递.txt"
+        读出传递数据(F)
+        分解命令参数()
+        If MyQjC.Is无界面 Then
+            Dim Fm As New Form打印模拟
+            Fm.直接打印()
+        Else
+            Application.Run(New Form打印模拟)
+        End If
+        写入传递数据(F)
+    End Sub
+
     Sub 处理(D() As String, Dzs As Integer)
         ' A first value below 1 selects window mode with the second value as page limit; otherwise
         ' every positive value is a problem number.
@@ -55,7 +85,7 @@ Module Amain
         MyQjC.已经打印页 = 0
         MyQjC.Is无界面 = False
         MyQjC.图zs = 0
-        If Yu.Module1.IsFileOk(F) = False Then
+        If 佳弈作业打印.YFile.FClass.IsFileOk(F) = False Then
             MyQjC.允许N页 = 5
             Exit Sub
         End If

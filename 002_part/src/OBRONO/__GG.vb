@@ -472,7 +472,7 @@ Public Class 一个参考图
         Dim BXX As Boolean '先走黑
         Dim LsJ(100, 100) As Integer
         Dim J As Integer, JJ As Integer, X As Integer, Y As Integer
-        If IsFileOk(F) = False Then
+        If 佳弈作业打印.YFile.FClass.IsFileOk(F) = False Then
             MsgBox("文件不存在，图读文件失败！")
             Exit Sub
         End If
@@ -536,14 +536,14 @@ Public Class 一个参考图
     ''' Size in cells is the span plus 1.2, plus the ko rows and 1.5 when any exist. Example:
     ''' corners (1,1) and (9,9) with two ko rows give 9.2 by 11.5.
     ''' </summary>
-    Public Overloads Function Get打印格数含劫() As PSingLe
+    Public Overloads Function Get打印格数含劫() As 佳弈作业打印.Yu.PSingLe
         Dim LsJ(100, 100) As Integer
         Dim Jzs As Integer = 打劫压缩(劫X, 劫Y, 劫zs, LsJ)
         Dim 劫行数 As Integer = 计算劫行数(LsJ, Jzs, 结束P.X - 起步P.X)
         If 劫行数 = 0 Then
-            Return New PSingLe(结束P.X - 起步P.X + 1.2, 结束P.Y - 起步P.Y + 1.2)
+            Return New 佳弈作业打印.Yu.PSingLe(结束P.X - 起步P.X + 1.2, 结束P.Y - 起步P.Y + 1.2)
         Else
-            Return New PSingLe(结束P.X - 起步P.X + 1.2, 结束P.Y - 起步P.Y + 劫行数 + 1.5)
+            Return New 佳弈作业打印.Yu.PSingLe(结束P.X - 起步P.X + 1.2, 结束P.Y - 起步P.Y + 劫行数 + 1.5)
         End If
     End Function
     ''' <summary>

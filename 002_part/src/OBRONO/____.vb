@@ -38,7 +38,7 @@ Structure 模拟位置
     ''' Needs 编号 and 大小 set and a current library loaded. Left and Top are left unchanged.
     ''' </summary>
     Public Sub 自动计算()
-        Dim pl As 死活题打印.Yu.PSingLe
+        Dim pl As 佳弈作业打印.Yu.PSingLe
         Dim 死活图 As New 死活题打印.SH.死活题(Amain.MyQj.当前死活库.题J(编号))
         Dim Tu = 死活图.Get参考图()
         pl = Tu.Get打印格数含劫()

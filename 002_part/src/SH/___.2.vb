@@ -748,6 +748,16 @@ BB:
         Return Lxy
     End Function
 
+    ''' <summary>
+    ''' The problem without its answers as a 19-line diagram from (1,1) to the extent of its stones
+    ''' and answers; it has no ko.
+    ''' </summary>
+    Public Function Get参考图() As 一个参考图
+        Dim Tu As New 一个参考图(题g, Nothing, Nothing, 0, New Point(1, 1), New Point(自动判别大小_横(), 自动判别大小_竖()))
+        Tu.棋盘大小 = 19
+        Return Tu
+    End Function
+
     Public Sub 存盘Dat格式(Fil As String)
         FileOpen(2, Fil, OpenMode.Output)
 

@@ -190,8 +190,7 @@ Public Class 死活库
     End Sub
 
     Function Get提示(H As Integer) As Integer
-        ' 难度提示 packs two numbers as Y*M + X, e.g. 47 gives hint 47\15 = 3, 难度j 47 Mod 15 = 2 and
-        ' difficulty 47\10 + 1 = 5.
+        ' 难度提示 packs two numbers as Y*M + X, e.g. 47 gives hint 47\15 = 3 and 难度j 47 Mod 15 = 2.
         Dim su As Integer = 解压Y(题J(H).难度提示, 15)
         Return su
     End Function
@@ -200,7 +199,8 @@ Public Class 死活库
         Return su
     End Function
     Function Get难度(H As Integer) As Integer
-        Return 解压Y(题J(H).难度提示, 10) + 1
+        ' The full difficulty is kept in JD69 (难度提示 holds it reduced to one base-15 digit).
+        Return 题J(H).JD69
     End Function
     Function Get题型(H As Integer) As Integer
         Return 题J(H).JD70
