@@ -38,6 +38,34 @@ Public Class Form演示
         ' points and a screen height of 1080, that is 1080 * 0.85 / 9 = 102.
         Return 全局变量Screen.Y * 0.85 / a
     End Function
+    ''' <summary>
+    ''' Fills the screen like the editor and shows the problem's own area, from 1 to its 自动判别大小.
+    ''' The exit zone is the top-right corner.
+    ''' </summary>
+    Private Sub 界面准备()
+        If (全局变量Screen.X / 全局变量Screen.Y) < 16 / 9 Then
+            Me.Size = New Point(全局变量Screen.X, CInt(全局变量Screen.X * 9 / 16))
+        Else
+            Me.Size = New Point(CInt(全局变量Screen.Y * 16 / 9), 全局变量Screen.Y)
+        End If
+        Me.StartPosition = FormStartPosition.Manual
+        Me.Location = New Point((全局变量Screen.X - Me.Width) / 2, (全局变量Screen.Y - Me.Height) / 2)
+        My起点 = New Point(1, 1)
+        Dim N As Integer = AMain.MyQj.当前死活题.自动判别大小()
+        My终点 = New Point(N, N)
+        MySize = 自动确定棋子像素()
+        MyQP = New F棋盘(MySize, 19, My起点, My终点)
+        MyQP.HQPNew_(PictureBox1)
+        ReDim My备份G(19, 19)
+        PictureBox1.Location = New Point(Me.Width * 0.35, (Me.Height - PictureBox1.Height) \ 2)
+        MyJd = New 纯棋串
+        MyMode = 1
+        Label提示.Text = AMain.MyQj.当前死活题.提示
+        Label提示.Location = New Point(Me.Width * 0.03, Me.Height * 0.1)
+        Label1.Location = New Point(Me.Width * 0.03, Me.Height * 0.2)
+        My退出location = New Point(1500, 0)
+        My退出终点 = New Point(1600, 100)
+    End Sub
     Private Sub 重来()
         MyJd.Zs = 0
         重画(AMain.MyQj.当前死活题.题g)

@@ -100,6 +100,24 @@ Partial Public Class Form死活题输入
         Dim i As Integer = Yu.全局变量Screen.Y * 0.85 / iI
         Return i
     End Function
+    ''' <summary>
+    ''' Shows 1..13 (BD13 stores 13x13). The board sits right of centre, the tools in the column left
+    ''' of it; 文本初始 puts the hint below the tool strip, and the move buttons go under the hint.
+    ''' The exit zone is the top-right corner.
+    ''' </summary>
+    Private Sub 界面准备()
+        My起点 = New Point(1, 1)
+        My终点 = New Point(13, 13)
+        MySize = 自动确定棋子像素()
+        MyQP = New OBRONO.F棋盘(MySize, 19, My起点, My终点)
+        ReDim My备份G(19, 19)
+        Dim K As Integer = MySize * 13.2
+        PictureBox1.Location = New Point(Me.Width * 0.4, (Me.Height - K) \ 2)
+        ToolStrip2.Location = New Point((PictureBox1.Left - ToolStrip2.Width) \ 2, Me.Height * 0.08)
+        GroupBox棋子移动.Location = New Point((PictureBox1.Left - GroupBox棋子移动.Width) \ 2, ToolStrip2.Bottom + Me.Height * 0.15)
+        My退出location = New Point(1500, 0)
+        My退出终点 = New Point(1600, 100)
+    End Sub
     '##############低层处理
 
 

@@ -43,6 +43,24 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:18003/")> _
+        Public ReadOnly Property 地址IP() As String
+            Get
+                Return CType(Me("地址IP"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("1")> _
+        Public ReadOnly Property 机构代码() As Integer
+            Get
+                Return CType(Me("机构代码"), Integer)
+            End Get
+        End Property
     End Class
 End Namespace
 

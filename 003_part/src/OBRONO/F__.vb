@@ -48,6 +48,26 @@ Partial Friend Class F棋盘
         Ge = MGe
         init()
     End Sub
+    Sub New(ByVal MGe As Integer, ByVal QPSize As Integer)
+        棋盘大小 = QPSize
+        LinePoint1 = New Point(1, 1)
+        LinePoint2 = New Point(QPSize, QPSize)
+        Ge = MGe
+        init()
+    End Sub
+    ''' <summary>
+    ''' The first line sits 0.6*Ge in, so the lines of a GetZsize board are Ge apart.
+    ''' </summary>
+    Private Sub init()
+        Left = Ge * 0.6
+        Top = Ge * 0.6
+        边距 = New Point(Left, Top)
+        黑子图 = My.Resources.黑3
+        白子图 = My.Resources.白棋3
+        黑笑脸图 = My.Resources.黑小笑
+        白笑脸图 = My.Resources.白小笑
+        换棋盘(1)
+    End Sub
 
     ''' <summary>
     ''' 原图 and 无线原图 are rebuilt from the new background at the current Ge. Call this again after Ge

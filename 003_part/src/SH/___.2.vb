@@ -77,7 +77,7 @@ Public Class 死活题
 #End Region
 
 #Region " 死活题  函数接口 3个 "
-    Private Sub 初始化(ByVal j As 围棋题目.Zx.字节死活_103)
+    Private Sub 初始化(ByVal j As 围棋题目.SH.字节死活_103)
         字节ToMe(j)
     End Sub
 
