@@ -158,4 +158,160 @@ Public Class Part002Tests
         Assert.Equal(1, Ziel.Z总数)
         Assert.Equal(26, CInt(Ziel.题J(1).JD70))
     End Sub
+
+    ''' <summary>
+    ''' Dark points (every second pixel) of the preview page in the given rectangle.
+    ''' </summary>
+    Private Shared Function 黑点(ByVal F As Form打印模拟, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer) As Integer
+        Dim B As Bitmap = F.PictureBox1.Image
+        Dim N As Integer = 0
+        For i = X To Math.Min(X + W, B.Width) - 1 Step 2
+            For j = Y To Math.Min(Y + H, B.Height) - 1 Step 2
+                Dim C As Color = B.GetPixel(i, j)
+                If C.A > 0 AndAlso C.GetBrightness() < 0.5 Then N += 1
+            Next
+        Next
+        Return N
+    End Function
+
+    ''' <summary>
+    ''' Runs A and returns the PDF files the printer wrote meanwhile.
+    ''' </summary>
+    Private Shared Function 取打印(ByVal A As Action) As String()
+        Dim PdfDir As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        IO.Directory.CreateDirectory(PdfDir)
+        Dim Before As New HashSet(Of String)(IO.Directory.GetFiles(PdfDir))
+        A()
+        For i = 1 To 60
+            Dim Neu = IO.Directory.GetFiles(PdfDir).Where(Function(F) Not Before.Contains(F)).ToArray()
+            If Neu.Length > 0 Then
+                Threading.Thread.Sleep(1000)
+                Return Neu
+            End If
+            Threading.Thread.Sleep(500)
+        Next
+        Return {}
+    End Function
+
+    ''' <summary>
+    ''' Typed numbers fill the preview, six to a page in the checked 2*3 layout; >>, << and the page
+    ''' box turn the pages; each layout sets its margins; Panel高级 takes margins, gaps, size and the
+    ''' pages to print, capped by what is left of the day's allowance.
+    ''' </summary>
+    <Fact>
+    Public Sub 预览版式与高级设置()
+        开库()
+        Using F As New Form打印模拟
+            F.Show()
+            F.TextBox1.Text = "1,2,3,4,5,6,7"
+            Assert.Equal("7", F.Label1.Text)
+            Assert.Equal("共2页", F.Label总页数.Text)
+            Assert.True(黑点(F, 430, 820, 350, 300) > 0)
+            F.Button7.PerformClick()
+            Assert.Equal("2", F.TextBox页.Text)
+            Assert.True(黑点(F, 80, 80, 350, 370) > 0)
+            Assert.Equal(0, 黑点(F, 430, 0, 370, 1150))
+            F.Button8.PerformClick()
+            F.TextBox页.Text = "2"
+            Assert.Equal(0, 黑点(F, 430, 0, 370, 1150))
+            For Each L In {Tuple.Create(F.RadioButton1, "60", "共1页"), Tuple.Create(F.RadioButton3, "200", "共4页"),
+                           Tuple.Create(F.RadioButton4, "100", "共7页"), Tuple.Create(F.RadioButton5, "100", "共1页"),
+                           Tuple.Create(F.RadioButton6, "50", "共1页"), Tuple.Create(F.RadioButton2, "80", "共2页")}
+                L.Item1.PerformClick()
+                Assert.Equal(L.Item2, F.Label左边距.Text)
+                Assert.Equal(L.Item3, F.Label总页数.Text)
+            Next
+            Assert.Equal("48", F.Label大小.Text)
+            F.ToolStripButton5.PerformClick()
+            Assert.Equal(1, 答(Sub() 点(F.Label横间距), "100"))
+            Assert.Equal("41", F.Label大小.Text)
+            Assert.True(黑点(F, 40, 0, 150, 1150) > 0)
+            答(Sub() 点(F.Label左边距), "300")
+            Assert.Equal(0, 黑点(F, 0, 0, 250, 1150))
+            答(Sub() 点(F.Label大小), "9")
+            Assert.Equal("41", F.Label大小.Text)
+            Amain.MyQjC.已经打印页 = 4
+            答(Sub() 点(F.Label页数), "2")
+            Assert.Equal("1", F.Label页数.Text)
+            Amain.MyQjC.已经打印页 = 3
+            答(Sub() 点(F.Label页数), "2")
+            Assert.Equal("2", F.Label页数.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The search panel steps through the difficulties and picks a type in FormGet棋手名; the list
+    ''' holds the problems whose record has that difficulty and type.
+    ''' </summary>
+    <Fact>
+    Public Sub 按难度与题型检索()
+        开库()
+        Using F As New Form打印模拟
+            F.Show()
+            F.ToolStripButton16.PerformClick()
+            F.Button5.PerformClick()
+            Assert.Equal("1,3", F.TextBox1.Text)
+            F.Button5.PerformClick()
+            Assert.Equal("2", F.TextBox难.Text)
+            Assert.Equal("2,5,10", F.TextBox1.Text)
+            F.Button6.PerformClick()
+            Assert.Equal(1, 答(Sub() 点(F.LabelTx), "一气提"))
+            Assert.Equal("一气提", F.LabelTx.Text)
+            Assert.Equal("3", F.TextBox1.Text)
+            Assert.Equal("1", F.Label1.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 打印 prints the page into the PDF printer and counts it; once more pages are printed than
+    ''' allowed it only shows the limit message.
+    ''' </summary>
+    <Fact>
+    Public Sub 打印计入每日限额()
+        开库()
+        Amain.MyQjC.允许N页 = 1
+        Using F As New Form打印模拟
+            F.Show()
+            F.TextBox1.Text = "1,2,3,4,5,6,7"
+            Dim Pdf = 取打印(Sub() 答(Sub() F.ToolStripButton11.PerformClick(), ""))
+            Assert.Single(Pdf)
+            Assert.Equal(1, PDF页数(Pdf(0)))
+            Assert.Equal(1, Amain.MyQjC.已经打印页)
+            Amain.MyQjC.已经打印页 = 2
+            Assert.Equal(1, 答(Sub() F.ToolStripButton11.PerformClick(), ""))
+            Assert.Equal(2, Amain.MyQjC.已经打印页)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 清空 empties the list and the preview.
+    ''' </summary>
+    <Fact>
+    Public Sub 清空()
+        开库()
+        Using F As New Form打印模拟
+            F.Show()
+            F.TextBox1.Text = "4,5"
+            Assert.True(黑点(F, 0, 0, 800, 1150) > 0)
+            F.ToolStripButton15.PerformClick()
+            Assert.Equal("", F.TextBox1.Text)
+            Assert.Equal("0", F.Label1.Text)
+            Assert.Equal(0, 黑点(F, 0, 0, 800, 1150))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Problem numbers on the command line print one page without a window, and the pages printed
+    ''' go into the pass file at the end.
+    ''' </summary>
+    <Fact>
+    Public Sub 命令行直接打印()
+        Dim Exe As String = IO.Path.Combine(仓库目录(), "002_part", "src", "bin", "Debug", "net48", "死活题打印.exe")
+        Dim Pass As String = IO.Path.Combine(IO.Path.GetDirectoryName(Exe), "传递.txt")
+        IO.File.WriteAllText(Pass, "5")
+        Dim Pdf = 运行并取打印(Exe, "3 5 7")
+        Assert.Single(Pdf)
+        Assert.Equal(1, PDF页数(Pdf(0)))
+        Assert.Equal("1", IO.File.ReadAllText(Pass).Trim())
+    End Sub
 End Class
