@@ -10,6 +10,7 @@ Partial Public Class Form打印模拟
     Private MyList集 As 佳弈作业打印.Yu.串集
     Private DyYe As Integer  '第几页
     Private Is修改 As Boolean
+    ' Layout and margins start as those of the designer's checked RadioButton2 (2*3).
     Private My左边距 As Integer = 80
     Private My上边距 As Integer = 80
     Private My横间距 As Integer = 60
