@@ -46,11 +46,13 @@ Partial Public Class Form打印模拟
             Exit Sub
         End If
         画_Auto(True, N_No)
-        打印一页(e, DyYe)
+        Dim 页 As New 佳弈作业打印.Yu.打印页(e)
+        打印一页(页.Pe, DyYe)
         ' Counted before the next-page decision, so every page sent to the printer counts against
         ' the daily limit.
         Amain.MyQjC.已经打印页 = Amain.MyQjC.已经打印页 + 1
-        OBRONO.围棋打印.打印广告(e.Graphics)
+        OBRONO.围棋打印.打印广告(页.Pe.Graphics)
+        页.输出(e)
         DyYe = DyYe + 1
         ' DyYe starts at 1 per job, so exactly My打印几页 pages are requested unless the problems run
         ' out first.
