@@ -42,7 +42,7 @@ Partial Public Class Form死活题输入
     ''' <summary>
     ''' 's' moves the current problem to position i, which must be in 1..Z总数.
     ''' </summary>
-    Private Sub Form死活题输入_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Form死活题输入_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If e.KeyChar = "s" Or e.KeyChar = "S" Then
             Dim aSH死活 As New 围棋题目.SH.字节死活_103
             aSH死活 = MyQj.当前死活题.MeTo字节

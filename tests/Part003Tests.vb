@@ -1,0 +1,316 @@
+Imports System.Reflection
+Imports 围棋题目
+
+''' <summary>
+''' The library server's stand-in (stubs/题库服务器) on a free port, with an empty folder, for the
+''' tests of part 003.
+''' </summary>
+Public Class 题库服务器夹具
+    Implements IDisposable
+    Public ReadOnly 目录 As String = 新目录()
+    Public ReadOnly 地址 As String
+    Private ReadOnly P As Diagnostics.Process
+
+    Sub New()
+        Dim L As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        L.Start()
+        Dim Port As Integer = CType(L.LocalEndpoint, Net.IPEndPoint).Port
+        L.Stop()
+        地址 = "http://127.0.0.1:" & Port & "/"
+        Dim S As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "题库服务器.exe") & """ " & Port & " """ & 目录 & """")
+        S.UseShellExecute = False
+        S.RedirectStandardOutput = True
+        P = Diagnostics.Process.Start(S)
+        ' It prints its address once it listens.
+        P.StandardOutput.ReadLine()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        P.Kill()
+        P.WaitForExit()
+    End Sub
+End Class
+
+Public Class Part003Tests
+    Implements IClassFixture(Of 题库服务器夹具)
+    Private Shared 机构数 As Integer
+    Private ReadOnly 服务器 As 题库服务器夹具
+    ''' <summary>
+    ''' Each test has an institution of its own, so its library starts empty.
+    ''' </summary>
+    Private 机构 As Integer
+    Private ReadOnly 消息 As New List(Of String)
+    Private 步 As Queue(Of Action(Of Form死活题输入))
+    Private 答 As Queue(Of Func(Of Form, Boolean))
+    Private 忙 As Boolean
+    Private 答中 As Form
+    Private 错 As Exception
+    Private 拍 As Integer
+
+    Sub New(ByVal S As 题库服务器夹具)
+        服务器 = S
+        机构数 += 1
+        机构 = 机构数
+    End Sub
+
+    ''' <summary>
+    ''' Starts part 003 through its Sub Main against the test's server. A timer hands each dialog on
+    ''' top of the editor (message and input boxes, the part's own dialogs) to the next answer, which
+    ''' returns True when done with it, and otherwise runs the next step on the editor; once the
+    ''' steps are done it closes the editor.
+    ''' </summary>
+    Private Sub 运行(ByVal 步骤 As Action(Of Form死活题输入)(), ByVal ParamArray 应答() As Func(Of Form, Boolean))
+        围棋题目.My.MySettings.Default("地址IP") = 服务器.地址
+        围棋题目.My.MySettings.Default("机构代码") = 机构
+        步 = New Queue(Of Action(Of Form死活题输入))(步骤)
+        答 = New Queue(Of Func(Of Form, Boolean))(应答)
+        忙 = False
+        答中 = Nothing
+        错 = Nothing
+        拍 = 0
+        Using T As New Timer With {.Interval = 50}
+            AddHandler T.Tick, AddressOf 驱动
+            T.Start()
+            AMain.Main()
+        End Using
+        If 错 IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(错).Throw()
+        Assert.Empty(答)
+    End Sub
+
+    ''' <summary>
+    ''' Steps and answers are posted to the message loop rather than run in the tick, so the timer
+    ''' still ticks inside the modal loops they open.
+    ''' </summary>
+    Private Sub 驱动(ByVal sender As Object, ByVal A As EventArgs)
+        拍 += 1
+        Dim Fs = Application.OpenForms.Cast(Of Form)().ToArray()
+        Dim D = Fs.LastOrDefault(Function(F) Not TypeOf F Is Form死活题输入)
+        Dim E = Fs.OfType(Of Form死活题输入)().FirstOrDefault()
+        If 拍 > 1200 Then
+            执行(Sub() Throw New TimeoutException("程序未结束"))
+        ElseIf D IsNot Nothing Then
+            If D Is 答中 Then Exit Sub
+            答中 = D
+            D.BeginInvoke(Sub()
+                              执行(Sub()
+                                     If 答.Count = 0 Then Throw New InvalidOperationException("未应答的对话框")
+                                     If 答.Peek()(D) Then 答.Dequeue()
+                                 End Sub)
+                              答中 = Nothing
+                          End Sub)
+        ElseIf Not 忙 AndAlso E IsNot Nothing AndAlso E.Visible Then
+            If 步.Count = 0 Then
+                E.Close()
+                Exit Sub
+            End If
+            忙 = True
+            Dim S = 步.Dequeue()
+            E.BeginInvoke(Sub()
+                              执行(Sub() S(E))
+                              忙 = False
+                          End Sub)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' On the first failure, keeps it and closes every form, which ends the program.
+    ''' </summary>
+    Private Sub 执行(ByVal S As Action)
+        Try
+            S()
+        Catch ex As Exception
+            If 错 Is Nothing Then 错 = ex
+            For Each F In Application.OpenForms.Cast(Of Form)().ToArray()
+                F.Close()
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Answers a message box or input box: keeps its text, types S into an input box, then clicks
+    ''' OK (or the button named B).
+    ''' </summary>
+    Private Function 确定(Optional ByVal S As String = Nothing, Optional ByVal B As String = "OK") As Func(Of Form, Boolean)
+        Return Function(F)
+                   Dim Fd = F.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   If Fd IsNot Nothing Then 消息.Add(Fd.GetValue(F))
+                   If S IsNot Nothing Then F.Controls.OfType(Of TextBox)().First().Text = S
+                   F.Controls.OfType(Of Button)().First(Function(C) C.Text = B).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    Private Shared Function 私有(ByVal O As Object, ByVal Name As String) As Object
+        Return O.GetType().GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(O)
+    End Function
+
+    ''' <summary>
+    ''' Raises MouseDown on a control or tool strip item, as a click there does.
+    ''' </summary>
+    Private Shared Sub 按下(ByVal O As Object, ByVal X As Integer, ByVal Y As Integer, Optional ByVal B As MouseButtons = MouseButtons.Left)
+        O.GetType().GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(O, {New MouseEventArgs(B, 1, X, Y, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' Clicks board point (X, Y) of a form's PictureBox1, through the form's own F棋盘.
+    ''' </summary>
+    Private Shared Sub 点(ByVal F As Form, ByVal X As Integer, ByVal Y As Integer, Optional ByVal B As MouseButtons = MouseButtons.Left)
+        Dim Q As OBRONO.F棋盘 = 私有(F, "MyQP")
+        按下(F.Controls("PictureBox1"), (X - 1) * Q.Ge + Q.Left, (Y - 1) * Q.Ge + Q.Top, B)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the exit zone, the top-right corner of the 1600x900 frame.
+    ''' </summary>
+    Private Shared Sub 退出(ByVal F As Form)
+        按下(F, 1550 * F.Width \ 1600, 50 * F.Height \ 900)
+    End Sub
+
+    Private Shared Function 题(ByVal 黑 As Point, ByVal 白 As Point, ByVal 解 As Point) As SH.死活题
+        Dim T As New SH.死活题
+        T.题g(黑.X, 黑.Y) = -99
+        T.题g(白.X, 白.Y) = -100
+        T.解答(1).添加(解.X, 解.Y)
+        T.重算解答Zs()
+        Return T
+    End Function
+
+    ''' <summary>
+    ''' Puts problems on the server as this institution's library, in the server's own file form.
+    ''' </summary>
+    Private Sub 存题库(ByVal ParamArray T() As SH.死活题)
+        Dim B As New List(Of Byte)(BitConverter.GetBytes(1))
+        For Each X In T
+            B.AddRange(X.MeTo字节().MetoByte())
+        Next
+        IO.File.WriteAllBytes(IO.Path.Combine(服务器.目录, 机构 & ".sh"), B.ToArray())
+    End Sub
+
+    Private Shared Function 库题(ByVal H As Integer) As SH.死活题
+        Return New SH.死活题(AMain.MyQj.当前死活库.题J(H))
+    End Function
+
+    <Fact>
+    Public Sub 启动时下载题库空库请输入新题()
+        运行({}, 确定())
+        Assert.Equal({"数据OK，请输入新题！"}, 消息)
+        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(5, 1), New Point(5, 2), New Point(6, 2)))
+        运行({Sub(F)
+                 Assert.Equal(2, AMain.MyQj.当前死活库.Z总数)
+                 Assert.Equal("1", F.ToolStripLabel编号.Text)
+                 Assert.Equal(-99, AMain.MyQj.当前死活题.题g(1, 1))
+             End Sub})
+    End Sub
+
+    <Fact>
+    Public Sub 黑白落子右键删除禁入区()
+        运行({Sub(F) F.ToolStripButton黑子.PerformClick(),
+              Sub(F) 点(F, 2, 2),
+              Sub(F) F.ToolStripButton白子.PerformClick(),
+              Sub(F) 点(F, 3, 2),
+              Sub(F) 点(F, 4, 2, MouseButtons.Right),
+              Sub(F) 点(F, 2, 2, MouseButtons.Right),
+              Sub(F) 点(F, 11, 11),
+              Sub(F)
+                  Dim G = AMain.MyQj.当前死活题.题g
+                  Assert.Equal({0, -100, 0}, {G(2, 2), G(3, 2), G(11, 11)})
+                  Assert.True(AMain.MyQj.is修改过)
+                  Dim Q As OBRONO.F棋盘 = 私有(F, "MyQP")
+                  Dim C = CType(F.PictureBox1.Image, Bitmap).GetPixel(2 * Q.Ge + Q.Left, Q.Ge + Q.Top + Q.Ge \ 4)
+                  Assert.True(C.R > 200 And C.G > 200 And C.B > 200, C.ToString())
+              End Sub}, 确定(), 确定())
+        Assert.Equal("3*3共9格是禁止输入区！", 消息(1))
+    End Sub
+
+    <Fact>
+    Public Sub 新题删题前后题跳转()
+        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)), 题(New Point(3, 1), New Point(3, 2), New Point(4, 2)))
+        运行({Sub(F) F.ToolStripButton1.PerformClick(),
+              Sub(F) F.ToolStripButton1.PerformClick(),
+              Sub(F) F.ToolStripButton1.PerformClick(),
+              Sub(F) Assert.Equal(-99, AMain.MyQj.当前死活题.题g(3, 1)),
+              Sub(F) F.ToolStripButton12.PerformClick(),
+              Sub(F) Assert.Equal("2", F.ToolStripLabel编号.Text),
+              Sub(F) F.ToolStripLabel编号.PerformClick(),
+              Sub(F) F.ToolStripButton12.PerformClick(),
+              Sub(F) F.ToolStripButton4.PerformClick(),
+              Sub(F)
+                  Assert.Equal(4, AMain.MyQj.当前题存储号)
+                  Assert.True(AMain.MyQj.当前死活题.is空题())
+              End Sub,
+              Sub(F) F.ToolStripButton14.PerformClick(),
+              Sub(F) F.ToolStripLabel编号.PerformClick(),
+              Sub(F) F.ToolStripButton14.PerformClick(),
+              Sub(F)
+                  Assert.Equal(2, AMain.MyQj.当前死活库.Z总数)
+                  Assert.Equal(1, AMain.MyQj.当前题存储号)
+                  Assert.Equal(-99, 库题(2).题g(3, 1))
+              End Sub}, 确定(), 确定("1"), 确定(), 确定(), 确定("2"))
+        Assert.Equal({"最后一题！", "已经是第一题", "删除本题失败"}, 消息)
+    End Sub
+
+    <Fact>
+    Public Sub 按S插入到编号()
+        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)))
+        运行({Sub(F) F.ToolStripButton4.PerformClick(),
+              Sub(F) F.ToolStripButton黑子.PerformClick(),
+              Sub(F) 点(F, 5, 5),
+              Sub(F) GetType(Form).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {New KeyPressEventArgs("s"c)}),
+              Sub(F)
+                  Assert.Equal(3, AMain.MyQj.当前死活库.Z总数)
+                  Assert.Equal(-99, 库题(1).题g(5, 5))
+                  Assert.Equal(-99, 库题(2).题g(1, 1))
+                  Assert.True(AMain.MyQj.当前死活库.is修改过)
+              End Sub}, 确定("1"), 确定())
+        Assert.Equal({"已成功存盘插入+"}, 消息)
+    End Sub
+
+    <Fact>
+    Public Sub 难度标签左减右加()
+        运行({Sub(F) 按下(F.ToolStripLabel难度, 1, 1),
+              Sub(F) 按下(F.ToolStripLabel难度, 1, 1),
+              Sub(F) 按下(F.ToolStripLabel难度, F.ToolStripLabel难度.Width - 1, 1),
+              Sub(F) 按下(F.ToolStripLabel难度, F.ToolStripLabel难度.Width - 1, 1),
+              Sub(F)
+                  Assert.Equal(2, AMain.MyQj.当前死活题.难度)
+                  Assert.Equal("难度 2", F.ToolStripLabel难度.Text)
+              End Sub}, 确定())
+    End Sub
+
+    <Fact>
+    Public Sub 平移换色转到左上角()
+        存题库(题(New Point(1, 12), New Point(2, 12), New Point(1, 13)))
+        Dim 黑白 = Function() {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2)}
+        运行({Sub(F) F.Button3.PerformClick(),
+              Sub(F) Assert.Equal({-99, -100}, 黑白()),
+              Sub(F) F.Button1.PerformClick(),
+              Sub(F) F.Button6.PerformClick(),
+              Sub(F) Assert.Equal(-99, AMain.MyQj.当前死活题.题g(3, 2)),
+              Sub(F) F.Button2.PerformClick(),
+              Sub(F) F.Button5.PerformClick(),
+              Sub(F) F.Button11.PerformClick(),
+              Sub(F) Assert.Equal({-100, -99}, 黑白()),
+              Sub(F) F.Button3.PerformClick()}, 确定(), 确定())
+        Assert.Equal({"完成调整至左上角！", "已经是在左上角！"}, 消息)
+    End Sub
+
+    <Fact>
+    Public Sub 退出区找错题否则上传重启读回()
+        运行({Sub(F) F.ToolStripButton黑子.PerformClick(),
+              Sub(F) 点(F, 2, 1),
+              Sub(F) 点(F, 2, 2),
+              Sub(F) 退出(F),
+              Sub(F)
+                  AMain.MyQj.当前死活题.解答(1).添加(1, 1)
+                  AMain.MyQj.当前死活题.重算解答Zs()
+                  AMain.MyQj.is修改过 = True
+              End Sub,
+              Sub(F) 退出(F),
+              Sub(F) Throw New Exception("退出区没有关闭")}, 确定(), 确定(), 确定())
+        Assert.Equal({"数据OK，请输入新题！", "检测到第1题有错误,请修订！", "错误类型：第1解答双数"}, 消息)
+        Dim B = IO.File.ReadAllBytes(IO.Path.Combine(服务器.目录, 机构 & ".sh"))
+        Assert.Equal(4 + 103, B.Length)
+        Assert.Equal(1, BitConverter.ToInt32(B, 0))
+        运行({Sub(F) Assert.Equal({-99, -99, 1}, {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2), AMain.MyQj.当前死活题.解答(1).X(1)})})
+    End Sub
+End Class
