@@ -113,7 +113,7 @@ Public Class Part003Tests
     End Sub
 
     ''' <summary>
-    ''' On the first failure, keeps it and closes every form, which ends the program.
+    ''' On the first failure, keeps it, closes every form and ends the program's message loop.
     ''' </summary>
     Private Sub 执行(ByVal S As Action)
         Try
@@ -123,6 +123,7 @@ Public Class Part003Tests
             For Each F In Application.OpenForms.Cast(Of Form)().ToArray()
                 F.Close()
             Next
+            Application.ExitThread()
         End Try
     End Sub
 
@@ -148,7 +149,11 @@ Public Class Part003Tests
     ''' Raises MouseDown on a control or tool strip item, as a click there does.
     ''' </summary>
     Private Shared Sub 按下(ByVal O As Object, ByVal X As Integer, ByVal Y As Integer, Optional ByVal B As MouseButtons = MouseButtons.Left)
-        O.GetType().GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(O, {New MouseEventArgs(B, 1, X, Y, 0)})
+        引发(O, "OnMouseDown", New MouseEventArgs(B, 1, X, Y, 0))
+    End Sub
+
+    Private Shared Sub 引发(ByVal O As Object, ByVal 名 As String, ByVal A As EventArgs)
+        O.GetType().GetMethod(名, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {A.GetType()}, Nothing).Invoke(O, {A})
     End Sub
 
     ''' <summary>
@@ -255,7 +260,7 @@ Public Class Part003Tests
         运行({Sub(F) F.ToolStripButton4.PerformClick(),
               Sub(F) F.ToolStripButton黑子.PerformClick(),
               Sub(F) 点(F, 5, 5),
-              Sub(F) GetType(Form).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {New KeyPressEventArgs("s"c)}),
+              Sub(F) 引发(F, "OnKeyPress", New KeyPressEventArgs("s"c)),
               Sub(F)
                   Assert.Equal(3, AMain.MyQj.当前死活库.Z总数)
                   Assert.Equal(-99, 库题(1).题g(5, 5))
@@ -312,5 +317,97 @@ Public Class Part003Tests
         Assert.Equal(4 + 103, B.Length)
         Assert.Equal(1, BitConverter.ToInt32(B, 0))
         运行({Sub(F) Assert.Equal({-99, -99, 1}, {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2), AMain.MyQj.当前死活题.解答(1).X(1)})})
+    End Sub
+
+    <Fact>
+    Public Sub 提示对话框选定或取消()
+        运行({Sub(F) 引发(F.Label提示, "OnClick", EventArgs.Empty),
+              Sub(F) 引发(F.Label提示, "OnClick", EventArgs.Empty),
+              Sub(F)
+                  Assert.Equal("对杀题：黑先胜", AMain.MyQj.当前死活题.提示)
+                  Assert.Equal("对杀题：黑先胜", F.Label提示.Text)
+              End Sub}, 确定(),
+             Function(D)
+                 CType(D, Form提示输入).ListBox1.SelectedItem = "对杀题：黑先胜"
+                 CType(D, Form提示输入).Button确定.PerformClick()
+                 Return True
+             End Function, 确定(, "取消"))
+    End Sub
+
+    ''' <summary>
+    ''' A problem read back without solutions; in the dialog a move is played and taken back, two
+    ''' solutions kept, a third kept and cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub 解答对话框下子退一手存解答删解答()
+        Dim T As New SH.死活题
+        T.题g(5, 5) = -99
+        T.题g(6, 5) = -100
+        存题库(T)
+        运行({Sub(F) F.ToolStripButton11.PerformClick(),
+              Sub(F)
+                  Dim 题 = AMain.MyQj.当前死活题
+                  Assert.Equal(2, 题.解答zs)
+                  Assert.Equal({1, 2, 3, 1, 1, 1}, {题.解答(1).X(1), 题.解答(1).X(2), 题.解答(1).X(3), 题.解答(1).Y(1), 题.解答(1).Y(2), 题.解答(1).Y(3)})
+                  Assert.Equal({1, 4, 4}, {题.解答(2).Zs, 题.解答(2).X(1), 题.解答(2).Y(1)})
+                  Assert.True(AMain.MyQj.is修改过)
+              End Sub},
+             Function(D)
+                 Dim J = CType(D, Form死活解答输入)
+                 点(J, 1, 1)
+                 点(J, 2, 1)
+                 点(J, 9, 9)
+                 J.Button退一手.PerformClick()
+                 点(J, 3, 1)
+                 J.Button存解答.PerformClick()
+                 点(J, 4, 4)
+                 J.Button存解答.PerformClick()
+                 点(J, 7, 7)
+                 J.Button存解答.PerformClick()
+                 J.ListBox解答.SelectedIndex = 2
+                 J.Button删解答.PerformClick()
+                 J.Button完成.PerformClick()
+                 Return True
+             End Function)
+    End Sub
+
+    ''' <summary>
+    ''' In the demo a move along solution 1 gets the program's reply and the last move the success
+    ''' frames; a click starts again, a wrong move gets the failure frames; the exit zone closes it.
+    ''' </summary>
+    <Fact>
+    Public Sub 演示应答胜利失败动画退出()
+        Dim T = 题(New Point(5, 5), New Point(6, 5), New Point(1, 1))
+        T.解答(1).添加(2, 1)
+        T.解答(1).添加(3, 1)
+        T.解答(2).添加(4, 4)
+        存题库(T)
+        Dim 步骤 = 0
+        Dim 中心 = Function(D As Form) CType(CType(D.Controls("PictureBox1"), PictureBox).Image, Bitmap).GetPixel(D.Controls("PictureBox1").Width \ 2, D.Controls("PictureBox1").Height \ 2)
+        ' Sub Main takes the frames from beside the entry program, here the test runner.
+        运行({Sub(F)
+                 AMain.MyQjF.胜利动画目录文件名 = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "动画", "胜利")
+                 AMain.MyQjF.失败动画目录文件名 = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "动画", "失败")
+             End Sub,
+             Sub(F) F.ToolStripButton3.PerformClick()},
+             Function(D)
+                 步骤 += 1
+                 Select Case 步骤
+                     Case 1
+                         点(D, 1, 1)
+                         Assert.Equal(1002, CType(私有(D, "My备份G"), Integer(,))(2, 1))
+                         点(D, 3, 1)
+                     Case 2
+                         If 私有(D, "MyMode") <> 2 Then 步骤 -= 1 : Return False
+                         Assert.Equal(Color.FromArgb(46, 139, 87), 中心(D))
+                         按下(D.Controls("PictureBox1"), 1, 1)
+                         点(D, 2, 2)
+                     Case 3
+                         If 私有(D, "MyMode") <> 3 Then 步骤 -= 1 : Return False
+                         Assert.Equal(Color.FromArgb(178, 34, 34), 中心(D))
+                         退出(D)
+                 End Select
+                 Return 步骤 = 3
+             End Function)
     End Sub
 End Class

@@ -74,8 +74,9 @@ Module AMain
         MyQj.棋盘Size = 19
         MyQjF.Is小字体 = False
         MyQjF.文件目录 = My.Application.Info.DirectoryPath & "\"
-        MyQjF.胜利动画目录文件名 = MyQjF.文件目录 & "动画\胜利"
-        MyQjF.失败动画目录文件名 = MyQjF.文件目录 & "动画\失败"
+        ' New Bitmap(path) gets no "\" mapping under Mono, so these are built with Path.Combine.
+        MyQjF.胜利动画目录文件名 = IO.Path.Combine(My.Application.Info.DirectoryPath, "动画", "胜利")
+        MyQjF.失败动画目录文件名 = IO.Path.Combine(My.Application.Info.DirectoryPath, "动画", "失败")
         MyQjS.题H = Val(Command())
         NetNet.NetHTTP.地址IP = My.Settings.地址IP
         MyQj.机构代码 = My.Settings.机构代码

@@ -18,11 +18,11 @@ Public Module YuClass
     End Function
 
     Public Sub 播放胜利()
-        Media.SystemSounds.Asterisk.Play()
+        Beep()
     End Sub
 
     Public Sub 播放失败()
-        Media.SystemSounds.Hand.Play()
+        Beep()
     End Sub
 End Module
 End Namespace
