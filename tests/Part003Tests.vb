@@ -183,8 +183,8 @@ Public Class Part003Tests
     ''' <summary>
     ''' Puts problems on the server as this institution's library, in the server's own file form.
     ''' </summary>
-    Private Sub 存题库(ByVal ParamArray T() As SH.死活题)
-        Dim B As New List(Of Byte)(BitConverter.GetBytes(1))
+    Private Sub 存题库(ByVal 版本 As Integer, ByVal ParamArray T() As SH.死活题)
+        Dim B As New List(Of Byte)(BitConverter.GetBytes(版本))
         For Each X In T
             B.AddRange(X.MeTo字节().MetoByte())
         Next
@@ -199,7 +199,7 @@ Public Class Part003Tests
     Public Sub 启动时下载题库空库请输入新题()
         运行({}, 确定())
         Assert.Equal({"数据OK，请输入新题！"}, 消息)
-        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(5, 1), New Point(5, 2), New Point(6, 2)))
+        存题库(1, 题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(5, 1), New Point(5, 2), New Point(6, 2)))
         运行({Sub(F)
                  Assert.Equal(2, AMain.MyQj.当前死活库.Z总数)
                  Assert.Equal("1", F.ToolStripLabel编号.Text)
@@ -229,7 +229,7 @@ Public Class Part003Tests
 
     <Fact>
     Public Sub 新题删题前后题跳转()
-        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)), 题(New Point(3, 1), New Point(3, 2), New Point(4, 2)))
+        存题库(1, 题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)), 题(New Point(3, 1), New Point(3, 2), New Point(4, 2)))
         运行({Sub(F) F.ToolStripButton1.PerformClick(),
               Sub(F) F.ToolStripButton1.PerformClick(),
               Sub(F) F.ToolStripButton1.PerformClick(),
@@ -256,7 +256,7 @@ Public Class Part003Tests
 
     <Fact>
     Public Sub 按S插入到编号()
-        存题库(题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)))
+        存题库(1, 题(New Point(1, 1), New Point(1, 2), New Point(2, 2)), 题(New Point(2, 1), New Point(2, 2), New Point(3, 2)))
         运行({Sub(F) F.ToolStripButton4.PerformClick(),
               Sub(F) F.ToolStripButton黑子.PerformClick(),
               Sub(F) 点(F, 5, 5),
@@ -284,7 +284,7 @@ Public Class Part003Tests
 
     <Fact>
     Public Sub 平移换色转到左上角()
-        存题库(题(New Point(1, 12), New Point(2, 12), New Point(1, 13)))
+        存题库(1, 题(New Point(1, 12), New Point(2, 12), New Point(1, 13)))
         Dim 黑白 = Function() {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2)}
         运行({Sub(F) F.Button3.PerformClick(),
               Sub(F) Assert.Equal({-99, -100}, 黑白()),
@@ -316,7 +316,11 @@ Public Class Part003Tests
         Dim B = IO.File.ReadAllBytes(IO.Path.Combine(服务器.目录, 机构 & ".sh"))
         Assert.Equal(4 + 103, B.Length)
         Assert.Equal(1, BitConverter.ToInt32(B, 0))
-        运行({Sub(F) Assert.Equal({-99, -99, 1}, {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2), AMain.MyQj.当前死活题.解答(1).X(1)})})
+        ' Read back after a restart; left unchanged, it is not uploaded again.
+        运行({Sub(F) Assert.Equal({-99, -99, 1}, {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2), AMain.MyQj.当前死活题.解答(1).X(1)}),
+              Sub(F) 退出(F),
+              Sub(F) Throw New Exception("退出区没有关闭")})
+        Assert.Equal(B, IO.File.ReadAllBytes(IO.Path.Combine(服务器.目录, 机构 & ".sh")))
     End Sub
 
     <Fact>
@@ -343,7 +347,7 @@ Public Class Part003Tests
         Dim T As New SH.死活题
         T.题g(5, 5) = -99
         T.题g(6, 5) = -100
-        存题库(T)
+        存题库(1, T)
         运行({Sub(F) F.ToolStripButton11.PerformClick(),
               Sub(F)
                   Dim 题 = AMain.MyQj.当前死活题
@@ -381,7 +385,7 @@ Public Class Part003Tests
         T.解答(1).添加(2, 1)
         T.解答(1).添加(3, 1)
         T.解答(2).添加(4, 4)
-        存题库(T)
+        存题库(1, T)
         Dim 步骤 = 0
         Dim 中心 = Function(D As Form) CType(CType(D.Controls("PictureBox1"), PictureBox).Image, Bitmap).GetPixel(D.Controls("PictureBox1").Width \ 2, D.Controls("PictureBox1").Height \ 2)
         ' Sub Main takes the frames from beside the entry program, here the test runner.
@@ -409,5 +413,24 @@ Public Class Part003Tests
                  End Select
                  Return 步骤 = 3
              End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Someone else uploaded while the editor was open: the upload merges their new problem in.
+    ''' </summary>
+    <Fact>
+    Public Sub 上传时服务器较新则并入新题()
+        Dim A = 题(New Point(1, 1), New Point(1, 2), New Point(2, 2))
+        Dim B = 题(New Point(3, 1), New Point(3, 2), New Point(4, 2))
+        存题库(1, A)
+        运行({Sub(F) 存题库(2, A, B),
+             Sub(F) F.ToolStripButton黑子.PerformClick(),
+             Sub(F) 点(F, 5, 5),
+             Sub(F) 退出(F)}, 确定(), 确定())
+        Assert.Equal("检测到其他人修改，程序将不重复题并入(共1题）以保证数据不丢失", 消息(0))
+        Dim S = IO.File.ReadAllBytes(IO.Path.Combine(服务器.目录, 机构 & ".sh"))
+        Assert.Equal(4 + 2 * 103, S.Length)
+        Assert.Equal(3, BitConverter.ToInt32(S, 0))
+        Assert.Equal(B.MeTo字节().MetoByte(), S.Skip(4 + 103).ToArray())
     End Sub
 End Class

@@ -49,6 +49,8 @@ Public Class 死活库
             题J_备份(I) = 题J(I)
         Next I
         备份Zs = Z总数
+        ' 添加 marks the library changed; as downloaded it is the server's, with nothing to upload.
+        is修改过 = False
     End Sub
     Public Sub 保存一题(ByVal H As Integer, ByVal J As 字节死活_103)
         题J(H) = J
