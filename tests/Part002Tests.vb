@@ -263,24 +263,36 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
-    ''' 打印 prints the page into the PDF printer and counts it; once more pages are printed than
-    ''' allowed it only shows the limit message.
+    ''' With 2 pages allowed on the command line (-1 2), 打印 prints page 1 and, after >>, page 2
+    ''' and counts them; the presses after that would pass the allowance and are refused, and the
+    ''' pass file takes back the 2 pages printed.
     ''' </summary>
     <Fact>
     Public Sub 打印计入每日限额()
         开库()
-        Amain.MyQjC.允许N页 = 1
+        Dim Pass As String = IO.Path.Combine(Amain.MyQj.MePath, "传递.txt")
+        IO.File.WriteAllText(Pass, "5")
+        读出传递数据(Pass)
+        处理({"", "-1", "2"}, 2)
         Using F As New Form打印模拟
             F.Show()
-            F.TextBox1.Text = "1,2,3,4,5,6,7"
-            Dim Pdf = 取打印(Sub() 答(Sub() F.ToolStripButton11.PerformClick(), ""))
-            Assert.Single(Pdf)
-            Assert.Equal(1, PDF页数(Pdf(0)))
-            Assert.Equal(1, Amain.MyQjC.已经打印页)
-            Amain.MyQjC.已经打印页 = 2
-            Assert.Equal(1, 答(Sub() F.ToolStripButton11.PerformClick(), ""))
+            F.TextBox1.Text = "1,3,5,7,9,11,13"
+            F.RadioButton2.PerformClick()
+            For Page = 1 To 2
+                Dim Pdf = 取打印(Sub() 答(Sub() F.ToolStripButton11.PerformClick(), ""))
+                Assert.Single(Pdf)
+                Assert.Equal(1, PDF页数(Pdf(0)))
+                Assert.Equal(Page, Amain.MyQjC.已经打印页)
+                F.Button7.PerformClick()
+            Next
+            Assert.Equal(2, 答(Sub()
+                                  F.ToolStripButton11.PerformClick()
+                                  F.ToolStripButton11.PerformClick()
+                              End Sub, "", ""))
             Assert.Equal(2, Amain.MyQjC.已经打印页)
         End Using
+        写入传递数据(Pass)
+        Assert.Equal("2", IO.File.ReadAllText(Pass).Trim())
     End Sub
 
     ''' <summary>

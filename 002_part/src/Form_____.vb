@@ -763,7 +763,7 @@ Partial Public Class Form打印模拟
     Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         If My题.Zs = 0 Then Exit Sub
         '打印
-        If Amain.MyQjC.已经打印页 > Amain.MyQjC.允许N页 Then
+        If Amain.MyQjC.已经打印页 + My打印几页 > Amain.MyQjC.允许N页 Then
             MsgBox("已经到达每日打印限制！")
 
             Exit Sub
