@@ -282,21 +282,39 @@ Public Class Part003Tests
               End Sub}, 确定())
     End Sub
 
+    ''' <summary>
+    ''' The turn to the top-left corner and the shifts move both solutions with the stones; a shape
+    ''' on the left edge is turned as well.
+    ''' </summary>
     <Fact>
     Public Sub 平移换色转到左上角()
-        存题库(1, 题(New Point(1, 12), New Point(2, 12), New Point(1, 13)))
+        Dim T = 题(New Point(1, 12), New Point(2, 12), New Point(1, 13))
+        T.解答(2).添加(2, 13)
+        T.重算解答Zs()
+        Dim 边 As New SH.死活题
+        边.题g(1, 9) = -99 : 边.题g(2, 9) = -99 : 边.题g(1, 10) = -100 : 边.题g(2, 10) = -100
+        存题库(1, T, 边)
         Dim 黑白 = Function() {AMain.MyQj.当前死活题.题g(2, 1), AMain.MyQj.当前死活题.题g(2, 2)}
+        Dim 解 = Function(Q As SH.死活题) {Q.解答(1).X(1), Q.解答(1).Y(1), Q.解答(2).X(1), Q.解答(2).Y(1)}
         运行({Sub(F) F.Button3.PerformClick(),
               Sub(F) Assert.Equal({-99, -100}, 黑白()),
+              Sub(F) Assert.Equal({1, 1, 1, 2}, 解(AMain.MyQj.当前死活题)),
               Sub(F) F.Button1.PerformClick(),
               Sub(F) F.Button6.PerformClick(),
-              Sub(F) Assert.Equal(-99, AMain.MyQj.当前死活题.题g(3, 2)),
+              Sub(F)
+                  Assert.Equal(-99, AMain.MyQj.当前死活题.题g(3, 2))
+                  Assert.Equal({2, 2, 2, 3}, 解(AMain.MyQj.当前死活题))
+              End Sub,
               Sub(F) F.Button2.PerformClick(),
               Sub(F) F.Button5.PerformClick(),
               Sub(F) F.Button11.PerformClick(),
               Sub(F) Assert.Equal({-100, -99}, 黑白()),
-              Sub(F) F.Button3.PerformClick()}, 确定(), 确定())
-        Assert.Equal({"完成调整至左上角！", "已经是在左上角！"}, 消息)
+              Sub(F) F.Button3.PerformClick(),
+              Sub(F) F.ToolStripButton1.PerformClick(),
+              Sub(F) Assert.Equal({1, 1, 1, 2}, 解(库题(1))),
+              Sub(F) F.Button3.PerformClick(),
+              Sub(F) Assert.Equal({-100, -99, -100, -99}, {AMain.MyQj.当前死活题.题g(4, 1), AMain.MyQj.当前死活题.题g(5, 1), AMain.MyQj.当前死活题.题g(4, 2), AMain.MyQj.当前死活题.题g(5, 2)})}, 确定(), 确定(), 确定())
+        Assert.Equal({"完成调整至左上角！", "已经是在左上角！", "完成调整至左上角！"}, 消息)
     End Sub
 
     <Fact>

@@ -339,7 +339,7 @@ Public Class 死活题
         Dim X, Y As Integer
         Dim Size1 As Integer = Size / 2 + 1
         For X = 1 To Size1
-            For Y = 11 To Size
+            For Y = Size1 To Size
                 If 题g(X, Y) <> 0 Then B角子数1 += 1
             Next Y
         Next X
@@ -371,12 +371,12 @@ Public Class 死活题
 
     Private Sub 题g旋转90度(ByVal Size As Integer)
         Dim TempGG(19, 19) As Integer
-        Dim X, Y, I, Temp As Integer
+        Dim X, Y, I, J, Temp As Integer
         For X = 1 To Size
             For Y = 1 To Size
                 ' The point (X, Y) moves to (Y, Size + 1 - X). With Size 13, (1, 1) goes to (1,
-                ' 13). The moves of 解答(1) get the same mapping, so they stay on the same stones;
-                ' other answers are not turned.
+                ' 13). The moves of every answer get the same mapping, so they stay on the same
+                ' stones.
                 TempGG(Y, Size + 1 - X) = 题g(X, Y)
             Next Y
         Next X
@@ -386,11 +386,13 @@ Public Class 死活题
             Next Y
         Next X
 
-        For I = 1 To Me.解答(1).Zs
-            Temp = Me.解答(1).X(I)
-            Me.解答(1).X(I) = Me.解答(1).Y(I)
-            Me.解答(1).Y(I) = Size + 1 - Temp
-        Next I
+        For J = 1 To Me.解答zs
+            For I = 1 To Me.解答(J).Zs
+                Temp = Me.解答(J).X(I)
+                Me.解答(J).X(I) = Me.解答(J).Y(I)
+                Me.解答(J).Y(I) = Size + 1 - Temp
+            Next I
+        Next J
 
     End Sub
 
@@ -432,6 +434,9 @@ Public Class 死活题
             Next J
         Next I
 
+        For I = 1 To 解答zs
+            解答(I).左移()
+        Next I
     End Sub
     Public Sub 右移()
 
@@ -448,6 +453,9 @@ Public Class 死活题
                 题g(I, J) = Temp(I, J)
             Next J
         Next I
+        For I = 1 To 解答zs
+            解答(I).右移()
+        Next I
     End Sub
     Public Sub 上移()
         Dim Temp(,) As Integer
@@ -463,6 +471,9 @@ Public Class 死活题
                 题g(I, J) = Temp(I, J)
             Next J
         Next I
+        For I = 1 To 解答zs
+            解答(I).上移()
+        Next I
     End Sub
     Public Sub 下移()
         Dim Temp(,) As Integer
@@ -477,6 +488,9 @@ Public Class 死活题
             For J = 1 To 19       'Fi格式g
                 题g(I, J) = Temp(I, J)
             Next J
+        Next I
+        For I = 1 To 解答zs
+            解答(I).下移()
         Next I
     End Sub
     Public Sub 换HB()
