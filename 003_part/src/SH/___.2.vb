@@ -371,12 +371,12 @@ Public Class 死活题
 
     Private Sub 题g旋转90度(ByVal Size As Integer)
         Dim TempGG(19, 19) As Integer
-        Dim X, Y, I, J, Temp As Integer
+        Dim X, Y, I As Integer
         For X = 1 To Size
             For Y = 1 To Size
                 ' The point (X, Y) moves to (Y, Size + 1 - X). With Size 13, (1, 1) goes to (1,
-                ' 13). The moves of every answer get the same mapping, so they stay on the same
-                ' stones.
+                ' 13). The moves of every answer get the same mapping (mode 7 of 纯棋串.旋转), so
+                ' they stay on the same stones.
                 TempGG(Y, Size + 1 - X) = 题g(X, Y)
             Next Y
         Next X
@@ -386,13 +386,9 @@ Public Class 死活题
             Next Y
         Next X
 
-        For J = 1 To Me.解答zs
-            For I = 1 To Me.解答(J).Zs
-                Temp = Me.解答(J).X(I)
-                Me.解答(J).X(I) = Me.解答(J).Y(I)
-                Me.解答(J).Y(I) = Size + 1 - Temp
-            Next I
-        Next J
+        For I = 1 To Me.解答zs
+            Me.解答(I).旋转(7, Size)
+        Next I
 
     End Sub
 
