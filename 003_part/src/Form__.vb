@@ -138,6 +138,7 @@ Public Class Form演示
             Next
 
         Next
+        g.Dispose()
         PictureBox1.Refresh()
 
     End Sub
@@ -253,11 +254,13 @@ Public Class Form演示
             MyMode = 2
 
         Else
+            Dim 旧图 As Image = PictureBox1.Image
             PictureBox1.Image = MyPic备份.Clone
             g = Graphics.FromImage(PictureBox1.Image)
             My目录 = AMain.MyQjF.胜利动画目录文件名 & MyZz.ToString & ".png"
             PIC = New Bitmap(My目录)
             g.DrawImage(PIC, New Rectangle(CInt((PictureBox1.Width - PIC.Width) * 0.5), CInt((PictureBox1.Height - PIC.Height) * 0.5), PIC.Width, PIC.Height), New Rectangle(0, 0, PIC.Width, PIC.Height), GraphicsUnit.Pixel)
+            g.Dispose() : PIC.Dispose() : 旧图.Dispose()
             PictureBox1.Refresh()
 
         End If
@@ -274,12 +277,14 @@ Public Class Form演示
             MyMode = 3
 
         Else
+            Dim 旧图 As Image = PictureBox1.Image
             PictureBox1.Image = MyPic备份.Clone
             g = Graphics.FromImage(PictureBox1.Image)
             My目录 = AMain.MyQjF.失败动画目录文件名 & MyZz.ToString & ".png"
             PIC = New Bitmap(My目录)
 
             g.DrawImage(PIC, New Rectangle(CInt((PictureBox1.Width - PIC.Width) * 0.5), CInt((PictureBox1.Height - PIC.Height) * 0.5), PIC.Width, PIC.Height), New Rectangle(0, 0, PIC.Width, PIC.Height), GraphicsUnit.Pixel)
+            g.Dispose() : PIC.Dispose() : 旧图.Dispose()
 
             PictureBox1.Refresh()
         End If
