@@ -168,6 +168,7 @@ Partial Public Class Form死活题输入
                 My备份G(I, JJ) = lsg(I, JJ)
             Next
         Next
+        Ggg.Dispose()
         Me.PictureBox1.Refresh()
     End Sub
     ''' <summary>
@@ -185,6 +186,7 @@ Partial Public Class Form死活题输入
                 My备份G(I, JJ) = MyQj.当前死活题.题g(I, JJ)
             Next
         Next
+        Ggg.Dispose()
         Me.PictureBox1.Refresh()
     End Sub
 
@@ -280,6 +282,7 @@ Partial Public Class Form死活题输入
                 Dim selectedCursor As New System.Windows.Forms.Cursor(ii)
                 Me.PictureBox1.Cursor = selectedCursor
         End Select
+        GG.Dispose() : Point大小.Dispose()
     End Sub
     Private Sub ToolStripButton白子_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton白子.Click
         My棋子状态 = -100
