@@ -83,12 +83,15 @@ Partial Friend Class F棋盘
             Case 3 : 棋盘图 = New Bitmap(540, 540)
                 Dim G1 As Graphics = Graphics.FromImage(棋盘图)
                 G1.Clear(Color.SeaGreen)
+                G1.Dispose()
             Case 4 : 棋盘图 = New Bitmap(540, 540)
                 Dim G2 As Graphics = Graphics.FromImage(棋盘图)
                 G2.Clear(Color.WhiteSmoke)
+                G2.Dispose()
             Case 5 : 棋盘图 = New Bitmap(540, 540)
                 Dim G3 As Graphics = Graphics.FromImage(棋盘图)
                 G3.Clear(Color.Orange)
+                G3.Dispose()
             Case Else : 棋盘图 = New Bitmap(My.Resources.bb0)
         End Select
 
@@ -215,6 +218,7 @@ Partial Friend Class F棋盘
         ' The destination is shifted back by the 0.6*Ge drawing margin, so the first cropped line
         ' lands near 边距.
         GG.DrawImage(B, New Rectangle(边距.X - XXgg, 边距.Y - YYgg, Tp2.X - TP1.X, Tp2.Y - TP1.Y), New Rectangle(TP1.X, TP1.Y, Tp2.X - TP1.X, Tp2.Y - TP1.Y), GraphicsUnit.Pixel)
+        GLocal.Dispose() : B.Dispose()
     End Sub
 
 
@@ -243,6 +247,7 @@ Partial Friend Class F棋盘
 
         Dim B = New Bitmap(棋盘图)
         P.Image = 放大方形体宽(放大方形体高(B, Ge * 20), Ge * 20)
+        B.Dispose()
         Dim GLocal As Graphics
         GLocal = Graphics.FromImage(原图)
         Hqp(GLocal)
@@ -255,6 +260,7 @@ Partial Friend Class F棋盘
             Dim G11 As Graphics
             G11 = Graphics.FromImage(P.Image)
             Hqp(G11)
+            G11.Dispose()
         Else
             Hqp(GLocal)
             TP1 = 棋盘PointTo像素Point(LinePoint1) : Tp2 = 棋盘PointTo像素Point(LinePoint2)
@@ -270,8 +276,10 @@ Partial Friend Class F棋盘
             G11 = Graphics.FromImage(P.Image)
             G11.DrawImage(原图, New Rectangle(0, 0, Tp2.X - TP1.X, Tp2.Y - TP1.Y), New Rectangle(TP1.X, TP1.Y, Tp2.X - TP1.X, Tp2.Y - TP1.Y), GraphicsUnit.Pixel)
             P.Size = New Point(X1, Y1)
+            G11.Dispose()
 
         End If
+        GLocal.Dispose()
     End Sub
     ''' <summary>
     ''' The result rounds to the nearest line, and an exact half goes to the lower one. For example,
