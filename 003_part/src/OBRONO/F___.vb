@@ -46,6 +46,7 @@ Class F劫
         For i = 1 To 200
             H记号(New Point(2, i), 4, -1, g)
         Next
+        g.Dispose()
         P.Size = New Point(Ge * 3.6, Ge * 203.2)
     End Sub
     ''' <summary>
@@ -96,7 +97,9 @@ Class F劫
         G.DrawImage(黑子图, New Rectangle(临P.X + 1, 临P.Y + 1, Ge - 1.0F, Ge - 1.0F), New Rectangle(0, 0, 96, 96), GraphicsUnit.Pixel)
         ' The 黑3 overlay goes on after the base black stone, so it must stay second. The source
         ' rectangle assumes 96×96 images.
-        G.DrawImage(My.Resources.黑3, New Rectangle(临P.X + 1, 临P.Y + 1, Ge - 1.0F, Ge - 1.0F), New Rectangle(0, 0, 96, 96), GraphicsUnit.Pixel)
+        Dim 黑3 As Bitmap = My.Resources.黑3
+        G.DrawImage(黑3, New Rectangle(临P.X + 1, 临P.Y + 1, Ge - 1.0F, Ge - 1.0F), New Rectangle(0, 0, 96, 96), GraphicsUnit.Pixel)
+        黑3.Dispose()
     End Sub
     Public Sub H白子(p As Point, G As Graphics)
         Dim 临P As Point = 棋盘PointTo像素Point(p)
@@ -109,7 +112,7 @@ Class F劫
     ''' </summary>
     Public Sub H数字(P As Point, sz$, HB%, ByRef g As Graphics)
         Dim 临P As Point = 棋盘PointTo像素Point(P)
-        Dim sb As New SolidBrush(Color.White)
+        Dim sb As SolidBrush
         If HB = 1 Then sb = New SolidBrush(Color.White) Else sb = New SolidBrush(Color.Black)
         Dim PYI! = (Ge * 0.1)
         Select Case sz.Length
@@ -142,6 +145,7 @@ Class F劫
                 Dim rect As New RectangleF(临P.X + pp.X, 临P.Y + pp.Y, size.Width, size.Height)
                 g.DrawString(sz, F1, sb, rect)
         End Select
+        sb.Dispose()
     End Sub
     ''' <summary>
     ''' PYI is a tenth of a cell, so shapes are laid out in tenths. Mode 1 is a triangle, 2 a
