@@ -160,6 +160,26 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
+    ''' 一个参考图: 换HB全部 swaps the ko entries with the board; 读文件 keeps only the file's ko
+    ''' entries, and a file too short to read leaves file number 1 free for the next load.
+    ''' </summary>
+    <Fact>
+    Public Sub 参考图换色与读文件()
+        Dim G(19, 19) As Integer
+        G(2, 2) = 5
+        Dim T As New OBRONO.一个参考图(G, {0, 3, 4, 6}, {0, 7, 7, 1008}, 3, New Point(1, 1), New Point(9, 9))
+        T.换HB全部()
+        Assert.Equal({1005, 1003, 1004, 1006, 1007, 8}, {T.Kgg(2, 2), T.劫X(1), T.劫X(2), T.劫X(3), T.劫Y(1), T.劫Y(3)})
+        Dim F As String = IO.Path.Combine(新目录(), "图.txt")
+        Dim U As New OBRONO.一个参考图(G, {0, 3}, {0, 7}, 1, New Point(1, 1), New Point(9, 9))
+        U.存盘(F)
+        IO.File.WriteAllText(F & "2", "1,1,9,9" & vbCrLf & " 0 , 0 , ")
+        Assert.ThrowsAny(Of Exception)(Sub() T.读文件(F & "2"))
+        T.读文件(F)
+        Assert.Equal({1, 3, 7}, {T.劫zs, T.劫X(1), T.劫Y(1)})
+    End Sub
+
+    ''' <summary>
     ''' Dark points (every second pixel) of the preview page in the given rectangle.
     ''' </summary>
     Private Shared Function 黑点(ByVal F As Form打印模拟, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer) As Integer

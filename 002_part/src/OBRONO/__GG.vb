@@ -289,6 +289,10 @@ Public Class 一个参考图
                 Kgg(I, J) = Lsg(I, J)
             Next J
         Next I
+        For I = 1 To 100
+            劫X(I) = 换黑白全部单个子(劫X(I))
+            劫Y(I) = 换黑白全部单个子(劫Y(I))
+        Next I
     End Sub
     Public Function is空题() As Boolean
         For I = 1 To 19
@@ -479,6 +483,7 @@ Public Class 一个参考图
         棋盘大小 = 19
         ' 劫读下一个 reads from this same file number 1.
         FileOpen(1, F, OpenMode.Input)
+        Try
         Input(1, X)
         If X < 0 Then
             BXX = False
@@ -506,6 +511,7 @@ Public Class 一个参考图
         Next J
         J = 0
         JJ = 0
+        ReDim 劫X(200), 劫Y(200)
         Do Until EOF(1)
             X = 劫读下一个()
             ' -1 means end of file, so a stored -1 also stops reading.
@@ -530,7 +536,9 @@ Public Class 一个参考图
             Y = X
         Loop
         劫整理()
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
     End Sub
     ''' <summary>
     ''' Size in cells is the span plus 1.2, plus the ko rows and 1.5 when any exist. Example:
