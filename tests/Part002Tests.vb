@@ -180,6 +180,29 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
+    ''' 一局棋的数据: stepping back to move 0 gives back the colour it was made with; a setup stone
+    ''' moves on the starting position; a stone on the first line spreads its influence.
+    ''' </summary>
+    <Fact>
+    Public Sub 对局数据与影响力()
+        Dim G(19, 19) As Integer
+        G(5, 1) = 1
+        Dim Q As New OBRONO.一局棋的数据(G, 1)
+        Q.x1(1) = 10 : Q.y1(1) = 10 : Q.Zs = 1
+        Q.重新生成所有gg()
+        Q.跳到手(1)
+        Q.后退One()
+        Assert.Equal(1, Q.HB)
+        Q.处理移动一格后数据(5, 1, 5, 2)
+        Assert.Equal({0, 1, 1}, {Q.Gg.g(5, 1), Q.Gg.g(5, 2), Q.Gg.g(10, 10)})
+        Dim S As New OBRONO.思考者棋盘G
+        S.Gg.g(5, 1) = 1
+        Dim XG(19, 19) As Integer
+        S.带回影响力(XG)
+        Assert.Equal({500, 9}, {XG(5, 1), XG(5, 2)})
+    End Sub
+
+    ''' <summary>
     ''' Dark points (every second pixel) of the preview page in the given rectangle.
     ''' </summary>
     Private Shared Function 黑点(ByVal F As Form打印模拟, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer) As Integer

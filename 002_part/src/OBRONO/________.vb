@@ -34,6 +34,7 @@ Public Class 一局棋的数据
             Next
         Next
         HB = Atas
+        ZtGG(0).HB = Atas
         Zs = 0
         当前手数 = 0
     End Sub
@@ -96,8 +97,14 @@ Public Class 一局棋的数据
         Dim new1 As New P19(px1, py1)
         Dim new2 As New P19(px2, py2)
         Dim sz As Integer = BackSZ(px1, py1)
-        x1(sz) = new2.X
-        y1(sz) = new2.Y
+        If sz > 0 Then
+            x1(sz) = new2.X
+            y1(sz) = new2.Y
+        Else
+            ' A stone without a move number is a setup stone, so it moves on the starting position.
+            ZtGG(0).Gg.g(new2.X, new2.Y) = ZtGG(0).Gg.g(px1, py1)
+            ZtGG(0).Gg.g(px1, py1) = 0
+        End If
         重新生成所有gg()
     End Sub
 
@@ -264,7 +271,7 @@ Public Class 思考者棋盘G
         ' onto a stone's ±500 cell. An empty point next to one stone of colour 1 and diagonal to
         ' one of colour -1 gets 9 - 6 = 3.
         For i As Integer = 1 To 19
-            For j As Integer = 2 To 19
+            For j As Integer = 1 To 19
                 '枰上有子的情况
                 If Gg.g(i, j) = 1 Then
                     XG(i, j) = 500
