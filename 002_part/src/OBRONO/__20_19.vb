@@ -147,6 +147,9 @@ Class 棋盘图像数据_19
         ' Source and target are the same size, so nothing is scaled, and the window's first line
         ' lands near 左边距.
         GG.DrawImage(Bm, New Rectangle(左边距 - Lf, 上边距 - rf, P2.X - P1.X, P2.Y - P1.Y), New Rectangle(P1.X, P1.Y, P2.X - P1.X, P2.Y - P1.Y), GraphicsUnit.Pixel)
+        RectanglePen.Dispose()
+        g.Dispose()
+        Bm.Dispose()
     End Sub
     ''' <summary>
     ''' Draws a Dx2 by Dy2 corner from the top-left and ignores Dx1/Dy1. Top and left edges are 3
@@ -253,7 +256,7 @@ Class 棋盘图像数据_19
     Private Sub H数字(Pp As Point, sz As String, HB As Integer, ByRef g As Graphics)
 
         Dim FZ As System.Drawing.Font
-        Dim syf As System.Drawing.Brush = New SolidBrush(Color.White)
+        Dim syf As System.Drawing.Brush
         ' HB = 1 means a black stone, so the text is white; any other value gives black text.
         If HB = 1 Then syf = New SolidBrush(Color.White) Else syf = New SolidBrush(Color.Black)
         Dim x2 As Single = 格大小 * 0.1
@@ -303,6 +306,8 @@ Class 棋盘图像数据_19
                 g.DrawString(sz, FZ, syf, position) '调用DrawString方法在graphics对象上进行数字绘制
 
         End Select
+        syf.Dispose()
+        If FZ IsNot Nothing Then FZ.Dispose()
     End Sub
     Private Sub H记号(Pp As Point, Mode As Integer, HB As Integer, ByRef g As Graphics)
         Dim x2 As Single = 格大小 * 0.1
@@ -446,8 +451,8 @@ Class 棋盘图像数据_19
     ''' <summary>
     ''' Fills XX/YY from index 1 and returns the count. Mo is the centre line for odd sizes and 0
     ''' for even ones. Under 9 lines there is only a centre point, 9–10 use 3-3 points, 11–14 use
-    ''' 4-4 points, and 15 and up add side points at Mo. For 19 lines, 4, 10 and 16 give nine
-    ''' points.
+    ''' 4-4 points, and odd sizes from 15 up add side points at Mo. For 19 lines, 4, 10 and 16 give
+    ''' nine points.
     ''' </summary>
     Public Function 带回星位(XX() As Integer, YY() As Integer, Dx As Integer) As Integer
         Dim Mo As Integer
@@ -517,6 +522,7 @@ Class 棋盘图像数据_19
             no += 1
             XX(no) = Dx - 3
             YY(no) = Dx - 3
+            If Mo = 0 Then Return no
 
             no += 1
             XX(no) = 4

@@ -53,9 +53,9 @@ Public Class 棋盘GG
         For i = 1 To 4
             Dim LSP As P19 = p.四周(i)
             If LSP.IsOver = False Then
-                ' A result of 1 means a lone stone without liberties.
-                If g(LSP.X, LSP.Y) = HB * -1 And is没气(LSP.X, LSP.Y) = 1 Then
-                    If CZS = 1 Then
+                ' A result of 1 means a lone stone without liberties, more means a larger group.
+                If g(LSP.X, LSP.Y) = HB * -1 And is没气(LSP.X, LSP.Y) > 0 Then
+                    If CZS = 1 Or is没气(LSP.X, LSP.Y) > 1 Then
                         g(xi, yi) = 0
                         Return New Point(0, 0)
                     End If
