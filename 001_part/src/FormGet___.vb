@@ -29,10 +29,12 @@ Public Class FormGet棋手名
             Qsn = ""
             Close()
         End If
-        ' Keeps the index within 0..Count-1. Up at index 0 does nothing.
+        ' Keeps the index within 0..Count-1. Up at index 0 does nothing. Handled keeps a focused
+        ' list box from moving the selection a second step.
         If e.KeyCode = Keys.Up Then
             If ListBox1.SelectedIndex > 0 Then
                 ListBox1.SelectedIndex = ListBox1.SelectedIndex - 1
+                e.Handled = True
                 Exit Sub
             End If
         End If
@@ -41,6 +43,7 @@ Public Class FormGet棋手名
             ' list, Count-1 is -1, so nothing happens.
             If ListBox1.SelectedIndex < ListBox1.Items.Count - 1 Then
                 ListBox1.SelectedIndex = ListBox1.SelectedIndex + 1
+                e.Handled = True
             Else
             End If
         Else
