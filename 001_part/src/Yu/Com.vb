@@ -37,7 +37,7 @@ Public Module Str
         Dim i As Integer
         去除不常用字符 = ""
         For i = 1 To Len(S)
-            If Asc(S) > 36 Or Asc(Mid(S, i, 1)) < 0 Then
+            If Asc(Mid(S, i, 1)) > 36 Or Asc(Mid(S, i, 1)) < 0 Then
                 去除不常用字符 = 去除不常用字符 + Mid(S, i, 1)
             End If
         Next
@@ -340,7 +340,7 @@ Public Module Str
     End Function
     Private Function getSecPy(ByVal Hz As String) As String
         Dim Index As Integer, Wy As Integer
-        Hz = Hex$(Asc(Hz))      '用十六进制表示
+        Hz = Hex$(65536 + Asc(Hz))      '用十六进制表示
         Dim PY As String = "CJWGNSPGCGNESYPBTYYZDXYKYGTDJNNJQMBSGZSCYJSYYQPGKBZGYCYWJKGKLJYWKPJQHYTWDDZLSYMRYPYWWCCKZNKYYGTTNGJ"
         PY += "EYKKZYTCJNMCYLQLYPYSFQRPZSLWBTGKJFYXJWZLTBNCXJJJJTXDTTSQZYCDXXHGCKBPHFFSSWYBGMXLPBYLLLHLXSPZMYJHSOJN"
         PY += "GHDZQYKLGJHSGQZHXQGKEZZWYSCSCJXYEYXADZPMDSSMZJZQJYZCDJZWQJBDZBXGZNZCPWHWXHQKMWFBPBYDTJZZKQXYLYGXFPTY"

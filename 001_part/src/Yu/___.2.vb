@@ -70,15 +70,18 @@ Public Class 日期
     Sub 初始化Int(ByVal Yi As Integer, ByVal Mi As Integer, ByVal Di As Integer)
         Dim B As Date
         Dim Z As Date
-        ' A zero month or day becomes 1; a year outside 1900-2100 gives day 0.
+        ' A zero month or day becomes 1; a year outside 1900-2100, or a date past the UShort range
+        ' (6 Jun 2079), gives day 0.
         If Mi = 0 Then Mi = 1
         If Di = 0 Then Di = 1
         If Yi < 1900 Or Yi > 2100 Then Int日期 = 0 : Exit Sub
 
-        ' Leap years use Mod 4 only; in other years a February day over 28 becomes 28.
+        ' A February day over 28 becomes 28, or 29 in a leap year (1900 and 2100 are not).
         If Mi = 2 And Di > 28 Then
-            If Not (Yi Mod 4 = 0) Then '非闰年
+            If Not Date.IsLeapYear(Yi) Then '非闰年
                 Di = 28
+            ElseIf Di <= 31 Then
+                Di = 29
             End If
         End If
 
@@ -92,6 +95,7 @@ Public Class 日期
         B = #1/1/1900#
 
         Z = New Date(Yi, Mi, Di)
+        If DateDiff(DateInterval.Day, B, Z) > UShort.MaxValue Then Int日期 = 0 : Exit Sub
 
         Int日期 = DateDiff(DateInterval.Day, B, Z)
     End Sub
@@ -129,8 +133,8 @@ Public Class 日期
                 YI = 1
                 DA = 1
             End If
-            If Len(S) > 6 Then
-                DA = Val(Mid(S, 7))
+            If InStr(4, S, "/") > 0 Then
+                DA = Val(Mid(S, InStr(4, S, "/") + 1))
             Else
                 DA = 1
             End If
@@ -174,6 +178,8 @@ Public Class 日期
 
         ZH = GetDate()
         ZH = DateAdd(DateInterval.Year, 1, ZH)
+        ' Keeps the date within the UShort range.
+        If DateDiff(DateInterval.Day, #1/1/1900#, ZH) > UShort.MaxValue Then Exit Sub
 
         Int日期 = DateDiff(DateInterval.Day, #1/1/1900#, ZH)
     End Sub
@@ -182,6 +188,7 @@ Public Class 日期
 
         ZH = GetDate()
         ZH = DateAdd(DateInterval.Year, n, ZH)
+        If DateDiff(DateInterval.Day, #1/1/1900#, ZH) > UShort.MaxValue Then Exit Sub
 
         Int日期 = DateDiff(DateInterval.Day, #1/1/1900#, ZH)
     End Sub

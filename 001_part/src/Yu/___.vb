@@ -114,8 +114,8 @@ Public Class 串集
         FR = FreeFile()
         FileOpen(FR, F, OpenMode.Input)
         While Not EOF(FR)
-            ' Input reads delimited fields, so a comma in a line splits it into separate entries.
-            Input(FR, S)
+            ' Each line is one entry, as 存盘 writes them, commas and quotes included.
+            S = LineInput(FR)
             添加(S)
         End While
         Q(0) = FR
