@@ -243,7 +243,7 @@ Public Class 官子题
         Dim S As Integer = 0
         Cc = CInt(Size / 2 + 1)
         For R As Integer = 1 To Cc
-            For C As Integer = 11 To Size
+            For C As Integer = Cc To Size
                 If 题g(R, C) <> 0 Then S += 1
             Next
         Next
@@ -317,7 +317,7 @@ Public Class 官子题
     Sub 上移()
         Dim 题gT(19, 19) As Integer
         For I As Integer = 1 To 19
-            For J As Integer = 2 To 18
+            For J As Integer = 2 To 19
                 题gT(I, J - 1) = 题g(I, J)
             Next
         Next

@@ -210,7 +210,7 @@ Public Class 库检索
         If 指针 < Z检索总数 Then 指针 += 1
     End Sub
     Sub 退1()
-        If 指针 > 0 Then 指针 -= 1
+        If 指针 > 1 Then 指针 -= 1
     End Sub
     Function Get指针当前题() As Integer
         Return 检索(指针)
@@ -267,7 +267,7 @@ Public Class 死活库
         Next i
         FileClose(1)
 
-        is修改过 = True
+        is修改过 = False
     End Sub
 
     ''' <summary>

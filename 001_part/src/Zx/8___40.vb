@@ -140,11 +140,14 @@ Module 棋盘数据压缩
     ''' <summary>
     ''' Maps a Long to a ULong. A non-negative value stays as it is, and a negative -n becomes 2^63
     ''' + n. Example: -5 gives 9223372036854775813. This is not the two's-complement bit pattern.
+    ''' Long.MinValue, whose 2^63 + 2^63 lies past ULong, stands for 2^63 itself.
     ''' </summary>
     Public Function LongToUlong(ByVal B As Long) As ULong
         Dim C As ULong = 9223372036854775808UL
         If B >= 0 Then
             Return B
+        ElseIf B = Long.MinValue Then
+            Return C
         Else
             ' Decimal is used so that -B + 2^63 is added without Long or ULong overflow.
             Return Decimal.Add(B * -1, C)
@@ -157,8 +160,10 @@ Module 棋盘数据压缩
     ''' </summary>
     Public Function UlongToLong(ByVal B As ULong) As Long
         Dim C As ULong = 9223372036854775808UL
-        If B <= C Then
+        If B < C Then
             Return B
+        ElseIf B = C Then
+            Return Long.MinValue
         Else
             Return (B - C) * -1
         End If
