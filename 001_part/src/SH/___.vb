@@ -65,64 +65,64 @@ Public Class 死活题
         ' position.
         FileOpen(1, Fi, OpenMode.Binary)
         Try
-            Dim m As Integer, T As Boolean
-            Dim ok0 As Boolean = False, ok1 As Boolean = False
-            解答(1).Zs = 0
-            Dim Xi As Integer, Yi As Integer, Zh1 As String, De As Integer
-            Do
-                Zh1 = U
-                U = dcsgf(m, V)
-                ' In a value list such as AB[aa][bb], the second bracket comes back with no
-                ' identifier, so the previous one is reused.
-                If U = "" Then U = Zh1
-                '----------------------------------------
-                Select Case U
-                    Case "AB"
-                        ' SGF letters a to s map to 1 to 19, since Asc("a") is 97.
+        Dim m As Integer, T As Boolean
+        Dim ok0 As Boolean = False, ok1 As Boolean = False
+        解答(1).Zs = 0
+        Dim Xi As Integer, Yi As Integer, Zh1 As String, De As Integer
+        Do
+            Zh1 = U
+            U = dcsgf(m, V)
+            ' In a value list such as AB[aa][bb], the second bracket comes back with no
+            ' identifier, so the previous one is reused.
+            If U = "" Then U = Zh1
+            '----------------------------------------
+            Select Case U
+                Case "AB"
+                    ' SGF letters a to s map to 1 to 19, since Asc("a") is 97.
+                    Xi = Asc(Mid(V, 1, 1)) - 96
+                    Yi = Asc(Mid(V, 2, 1)) - 96
+                    题g(Xi, Yi) = -99
+                Case "AW"
+                    Xi = Asc(Mid(V, 1, 1)) - 96
+                    Yi = Asc(Mid(V, 2, 1)) - 96
+                    题g(Xi, Yi) = -100
+                Case "W"
+                    ' The colour of the first move sets T, and later moves do not change it.
+                    If ok0 = False Then
+                        T = False
+                        ok0 = True
+                    End If
+                    If ok1 = False Then
+                        解答zs = 1
                         Xi = Asc(Mid(V, 1, 1)) - 96
                         Yi = Asc(Mid(V, 2, 1)) - 96
-                        题g(Xi, Yi) = -99
-                    Case "AW"
+                        解答(1).Zs += 1
+                        De = 解答(1).Zs
+                        解答(1).X(De) = Xi
+                        解答(1).Y(De) = Yi
+                    End If
+                Case "B"
+                    If ok0 = False Then
+                        T = True : ok0 = True
+                    End If
+                    If ok1 = False Then
+                        解答zs = 1
                         Xi = Asc(Mid(V, 1, 1)) - 96
                         Yi = Asc(Mid(V, 2, 1)) - 96
-                        题g(Xi, Yi) = -100
-                    Case "W"
-                        ' The colour of the first move sets T, and later moves do not change it.
-                        If ok0 = False Then
-                            T = False
-                            ok0 = True
-                        End If
-                        If ok1 = False Then
-                            解答zs = 1
-                            Xi = Asc(Mid(V, 1, 1)) - 96
-                            Yi = Asc(Mid(V, 2, 1)) - 96
-                            解答(1).Zs += 1
-                            De = 解答(1).Zs
-                            解答(1).X(De) = Xi
-                            解答(1).Y(De) = Yi
-                        End If
-                    Case "B"
-                        If ok0 = False Then
-                            T = True : ok0 = True
-                        End If
-                        If ok1 = False Then
-                            解答zs = 1
-                            Xi = Asc(Mid(V, 1, 1)) - 96
-                            Yi = Asc(Mid(V, 2, 1)) - 96
-                            解答(1).Zs += 1
-                            De = 解答(1).Zs
-                            解答(1).X(De) = Xi
-                            解答(1).Y(De) = Yi
-                        End If
-                    Case "OVER" : Exit Do
-                    ' The first ")" closes the main line. Moves after it are not recorded, so only
-                    ' answer 1 is filled, from the first line of play.
-                    Case ")" : ok1 = True
-                End Select
-            Loop Until m >= LOF(1)
-            ' When the first recorded move was White, colours are swapped so the stored exercise reads
-            ' as Black to play. Answer coordinates are kept as read.
-            If T = False Then Call 换题g黑白()
+                        解答(1).Zs += 1
+                        De = 解答(1).Zs
+                        解答(1).X(De) = Xi
+                        解答(1).Y(De) = Yi
+                    End If
+                Case "OVER" : Exit Do
+                ' The first ")" closes the main line. Moves after it are not recorded, so only
+                ' answer 1 is filled, from the first line of play.
+                Case ")" : ok1 = True
+            End Select
+        Loop Until m >= LOF(1)
+        ' When the first recorded move was White, colours are swapped so the stored exercise reads
+        ' as Black to play. Answer coordinates are kept as read.
+        If T = False Then Call 换题g黑白()
         Finally
             FileClose(1)
         End Try
