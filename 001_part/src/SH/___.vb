@@ -64,6 +64,7 @@ Public Class 死活题
         ' Only answer 1 is rebuilt. The board is not cleared, so stones are added onto the current
         ' position.
         FileOpen(1, Fi, OpenMode.Binary)
+        Try
         Dim m As Integer, T As Boolean
         Dim ok0 As Boolean = False, ok1 As Boolean = False
         解答(1).Zs = 0
@@ -122,7 +123,9 @@ Public Class 死活题
         ' When the first recorded move was White, colours are swapped so the stored exercise reads
         ' as Black to play. Answer coordinates are kept as read.
         If T = False Then Call 换题g黑白()
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         ' Turns the board until corner A (1-9, 1-9) holds at least as many stones as each other
         ' corner. Answer 1 turns with it.
         Call 调整题g角度()
@@ -344,7 +347,7 @@ Public Class 死活题
     Public Sub 上移()
         Dim g(19, 19) As Integer
         For X As Integer = 1 To 19
-            For Y As Integer = 2 To 18
+            For Y As Integer = 2 To 19
                 g(X, Y - 1) = 题g(X, Y)
             Next
         Next
