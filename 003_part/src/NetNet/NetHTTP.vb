@@ -24,7 +24,7 @@ Module NetHTTP
         WinRequest = CreateObject("WinHttp.WinHttpRequest.5.1")
         WinRequest.Open("POST", 地址IP, False)
         WinRequest.SetRequestHeader("Content-Type", "application/x-www-form-urlencoded")
-        WinRequest.SetRequestHeader("Content-Length", 返回字符串纯长度(B.Length) & "")
+        WinRequest.SetRequestHeader("Content-Length", B.Length & "")
         WinRequest.Send(B)
         请求 = WinRequest.ResponseBody
         WinRequest = Nothing
