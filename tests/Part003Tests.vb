@@ -451,4 +451,18 @@ Public Class Part003Tests
         Assert.Equal(3, BitConverter.ToInt32(S, 0))
         Assert.Equal(B.MeTo字节().MetoByte(), S.Skip(4 + 103).ToArray())
     End Sub
+
+    ''' <summary>
+    ''' A pass move B[] stops the SGF import; its file is closed all the same, so the next import reads.
+    ''' </summary>
+    <Fact>
+    Public Sub SGF导入出错后再导入()
+        Dim D = 新目录()
+        IO.File.WriteAllText(IO.Path.Combine(D, "坏.sgf"), "(;AB[aa]AW[ba];B[])")
+        IO.File.WriteAllText(IO.Path.Combine(D, "好.sgf"), "(;AB[aa]AW[ba];B[ab])")
+        Assert.ThrowsAny(Of Exception)(Sub() Call New SH.死活题().SGF格式导入题目(IO.Path.Combine(D, "坏.sgf")))
+        Dim T As New SH.死活题
+        T.SGF格式导入题目(IO.Path.Combine(D, "好.sgf"))
+        Assert.Equal({-99, -100}, {T.题g(1, 1), T.题g(2, 1)})
+    End Sub
 End Class

@@ -117,6 +117,7 @@ Public Class 死活题
         dcSgfI2 = ""
 
         FileOpen(1, Fi, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
+        Try
         NotBk = False
         GotF = False
         Me.解答(1).Zs = 0            '-----解答数要初始化--可以后面调整
@@ -200,7 +201,9 @@ Public Class 死活题
         If fg = False Then 换题g黑白()
 
 
+        Finally
         FileClose(1)     '关闭文件
+        End Try
         调整题g角度(13)
 
         AMain.MyQj.is修改过 = True
