@@ -465,4 +465,33 @@ Public Class Part003Tests
         T.SGF格式导入题目(IO.Path.Combine(D, "好.sgf"))
         Assert.Equal({-99, -100}, {T.题g(1, 1), T.题g(2, 1)})
     End Sub
+
+    ''' <summary>
+    ''' A 串集 item with a comma reads back as one item; BD19 keeps point (19,19), also through its
+    ''' Long form; 初始化_Rand draws 1 to n once each; 清除不合格数据 keeps a move on line 19.
+    ''' </summary>
+    <Fact>
+    Public Sub 串集存读BD19往返随机序清除不合格数据()
+        Dim F = IO.Path.Combine(新目录(), "串.txt")
+        Dim S As New Yu.串集
+        S.添加("黑先,白后") : S.添加("劫")
+        S.存盘(F)
+        Dim S2 As New Yu.串集
+        S2.读入文件初始化(F)
+        Assert.Equal({"黑先,白后", "劫", ""}, {S2.GetStr(1), S2.GetStr(2), S2.GetStr(3)})
+        Dim G(19, 19) As Integer, G2(19, 19) As Integer, G3(19, 19) As Integer, L(9) As Long
+        G(19, 19) = -1 : G2(19, 19) = 1 : G3(19, 19) = 1
+        Dim B As New Zx.BD19(G)
+        B.带回棋盘_19(G2)
+        B.带回Long数组(L)
+        Call New Zx.BD19(L(1), L(2), L(3), L(4), L(5), L(6), L(7), L(8), L(9), L(0)).带回棋盘_19(G3)
+        Assert.Equal({-1, -1}, {G2(19, 19), G3(19, 19)})
+        Dim R As New Yu.Int集
+        R.初始化_Rand(5)
+        Assert.Equal({1, 2, 3, 4, 5}, Enumerable.Range(1, 5).Select(Function(I) R.GetH(I)).OrderBy(Function(V) V))
+        Dim C As New OBRONO.纯棋串
+        C.添加(19, 19) : C.添加(20, 3) : C.添加(3, 0)
+        C.清除不合格数据()
+        Assert.Equal({1, 19, 19}, {C.Zs, C.X(1), C.Y(1)})
+    End Sub
 End Class

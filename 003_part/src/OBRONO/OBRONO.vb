@@ -544,11 +544,11 @@ Public Class 纯棋串
     End Function
 
     ''' <summary>
-    ''' Only coordinates 1 to 18 pass, so both 0 and 19 are rejected.
+    ''' Only coordinates 1 to 19 pass, so both 0 and 20 are rejected.
     ''' </summary>
     Public Function IsOK数据(ByVal H) As Boolean
-        If X(H) <= 0 Or X(H) >= 19 Then Return False
-        If Y(H) <= 0 Or Y(H) >= 19 Then Return False
+        If X(H) <= 0 Or X(H) >= 20 Then Return False
+        If Y(H) <= 0 Or Y(H) >= 20 Then Return False
         Return True
     End Function
 

@@ -90,6 +90,7 @@ Public Class Int集
     Public Sub 初始化_Rand(ByVal Zs As Integer)
         Dim I As Integer
         ReDim Int(Zs + 1)
+        Me.Zs = Zs
         For I = 1 To Zs
             Int(I) = 0
         Next

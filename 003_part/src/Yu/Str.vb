@@ -104,9 +104,8 @@ Public Class 串集
         Fr = FreeFile()
         FileOpen(Fr, F, OpenMode.Input)
         Do Until EOF(Fr)
-            ' Input reads comma-delimited fields, so a line containing commas loads as several
-            ' items.
-            Input(Fr, str1)
+            ' One item a line, as 存盘 writes them; commas stay inside the item.
+            str1 = LineInput(Fr)
             添加(str1)
         Loop
         FileClose(Fr)

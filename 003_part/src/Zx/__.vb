@@ -401,7 +401,8 @@ End Class
 
 
 ''' <summary>
-''' A 19×19 board packed into nine 40-cell words AA(1..9); AA(0) is not used.
+''' A 19×19 board packed into nine 40-cell words AA(1..9); the last point (19,19), cell 361,
+''' is kept in AA(0) as its digit 0..2.
 ''' </summary>
 Public Class BD19
     Public AA(0 To 9) As ULong
@@ -410,7 +411,8 @@ Public Class BD19
             AA(i) = 0
         Next
     End Sub
-    Public Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long)
+    Public Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long, Optional ByVal A0 As Long = 0)
+        AA(0) = LongToUlong(A0)
         AA(1) = LongToUlong(A1)
         AA(2) = LongToUlong(A2)
         AA(3) = LongToUlong(A3)
@@ -495,10 +497,10 @@ Public Class BD19
         AA(9) = d40.IntS
     End Sub
     ''' <summary>
-    ''' BB needs indices 1..9. A word can exceed Long range, hence UlongToLong.
+    ''' BB needs indices 0..9. A word can exceed Long range, hence UlongToLong.
     ''' </summary>
     Public Sub 带回Long数组(ByVal BB() As Long)
-        For i As Integer = 1 To 9
+        For i As Integer = 0 To 9
             BB(i) = UlongToLong(AA(i))
         Next
     End Sub
@@ -533,6 +535,8 @@ Public Class BD19
                         d8(li - 280) = t
                     Case 321 To 360
                         d9(li - 320) = t
+                    Case 361
+                        AA(0) = t
                 End Select
             Next
         Next
@@ -561,6 +565,8 @@ Public Class BD19
                         lsg(i, j) = d8(li - 280)
                     Case 321 To 360
                         lsg(i, j) = d9(li - 320)
+                    Case 361
+                        lsg(i, j) = AA(0)
                 End Select
                 If lsg(i, j) = 2 Then
                     lsg(i, j) = -1
