@@ -487,7 +487,7 @@ Public Class 纯棋串
     Public Sub 下移()
         For i As Integer = 1 To Zs
             Y(i) = Y(i) + 1
-            If Y(i) < 0 Then Y(i) = 0
+            If Y(i) > 20 Then Y(i) = 0
         Next
     End Sub
 

@@ -385,8 +385,7 @@ Public Structure 字节死活_103
         Return True
     End Function
     ''' <summary>
-    ''' Records that differ only in JD61 to JD66 or in ID编号 still compare equal here, because those
-    ''' fields are not checked.
+    ''' Records that differ only in ID编号 still compare equal here, because it is not checked.
     ''' </summary>
     Public Function IsSame(ByVal J As 字节死活_103) As Boolean
         If J.棋盘状态1_40 <> 棋盘状态1_40 Then Return False
@@ -459,6 +458,12 @@ Public Structure 字节死活_103
         If J.JD58 <> JD58 Then Return False
         If J.JD59 <> JD59 Then Return False
         If J.JD60 <> JD60 Then Return False
+        If J.JD61 <> JD61 Then Return False
+        If J.JD62 <> JD62 Then Return False
+        If J.JD63 <> JD63 Then Return False
+        If J.JD64 <> JD64 Then Return False
+        If J.JD65 <> JD65 Then Return False
+        If J.JD66 <> JD66 Then Return False
 
         Return True
     End Function

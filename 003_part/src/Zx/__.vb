@@ -215,9 +215,11 @@ Module 棋盘数据压缩
     ''' <summary>
     ''' Inverse of UlongToLong: a negative n maps to 2^63 + |n|, so -5 gives 2^63 + 5. Long plus
     ''' ULong is computed as Decimal, so the sum does not overflow before the conversion.
+    ''' Long.MinValue gives 2^63 back.
     ''' </summary>
     Public Function LongToUlong(ByVal B As Long) As ULong
         Dim plusmax As ULong = 9223372036854775808UL
+        If B = Long.MinValue Then Return plusmax
         If B < 0 Then
             Return CType(B * -1 + plusmax, Decimal)
         Else
@@ -228,10 +230,11 @@ Module 棋盘数据压缩
     ''' <summary>
     ''' Values up to 2^63 - 1 pass unchanged. Above 2^63, B becomes -(B - 2^63), so 2^63 + 5 gives
     ''' -5. This is not two's complement, so such a Long must be read back with LongToUlong, not a
-    ''' bit cast.
+    ''' bit cast. 2^63 itself gives Long.MinValue.
     ''' </summary>
     Public Function UlongToLong(ByVal B As ULong) As Long
         Dim PM2 As ULong = 9223372036854775808UL
+        If B = PM2 Then Return Long.MinValue
         If B > PM2 Then
             Return CType(B - PM2, Decimal) * -1
         Else
