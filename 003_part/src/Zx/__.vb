@@ -215,9 +215,11 @@ Module 棋盘数据压缩
     ''' <summary>
     ''' Inverse of UlongToLong: a negative n maps to 2^63 + |n|, so -5 gives 2^63 + 5. Long plus
     ''' ULong is computed as Decimal, so the sum does not overflow before the conversion.
+    ''' Long.MinValue gives 2^63 back.
     ''' </summary>
     Public Function LongToUlong(ByVal B As Long) As ULong
         Dim plusmax As ULong = 9223372036854775808UL
+        If B = Long.MinValue Then Return plusmax
         If B < 0 Then
             Return CType(B * -1 + plusmax, Decimal)
         Else
@@ -228,10 +230,11 @@ Module 棋盘数据压缩
     ''' <summary>
     ''' Values up to 2^63 - 1 pass unchanged. Above 2^63, B becomes -(B - 2^63), so 2^63 + 5 gives
     ''' -5. This is not two's complement, so such a Long must be read back with LongToUlong, not a
-    ''' bit cast.
+    ''' bit cast. 2^63 itself gives Long.MinValue.
     ''' </summary>
     Public Function UlongToLong(ByVal B As ULong) As Long
         Dim PM2 As ULong = 9223372036854775808UL
+        If B = PM2 Then Return Long.MinValue
         If B > PM2 Then
             Return CType(B - PM2, Decimal) * -1
         Else
@@ -401,7 +404,8 @@ End Class
 
 
 ''' <summary>
-''' A 19×19 board packed into nine 40-cell words AA(1..9); AA(0) is not used.
+''' A 19×19 board packed into nine 40-cell words AA(1..9); the last point (19,19), cell 361,
+''' is kept in AA(0) as its digit 0..2.
 ''' </summary>
 Public Class BD19
     Public AA(0 To 9) As ULong
@@ -410,7 +414,8 @@ Public Class BD19
             AA(i) = 0
         Next
     End Sub
-    Public Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long)
+    Public Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long, Optional ByVal A0 As Long = 0)
+        AA(0) = LongToUlong(A0)
         AA(1) = LongToUlong(A1)
         AA(2) = LongToUlong(A2)
         AA(3) = LongToUlong(A3)
@@ -495,10 +500,10 @@ Public Class BD19
         AA(9) = d40.IntS
     End Sub
     ''' <summary>
-    ''' BB needs indices 1..9. A word can exceed Long range, hence UlongToLong.
+    ''' BB needs indices 0..9. A word can exceed Long range, hence UlongToLong.
     ''' </summary>
     Public Sub 带回Long数组(ByVal BB() As Long)
-        For i As Integer = 1 To 9
+        For i As Integer = 0 To 9
             BB(i) = UlongToLong(AA(i))
         Next
     End Sub
@@ -533,6 +538,8 @@ Public Class BD19
                         d8(li - 280) = t
                     Case 321 To 360
                         d9(li - 320) = t
+                    Case 361
+                        AA(0) = t
                 End Select
             Next
         Next
@@ -561,6 +568,8 @@ Public Class BD19
                         lsg(i, j) = d8(li - 280)
                     Case 321 To 360
                         lsg(i, j) = d9(li - 320)
+                    Case 361
+                        lsg(i, j) = AA(0)
                 End Select
                 If lsg(i, j) = 2 Then
                     lsg(i, j) = -1
