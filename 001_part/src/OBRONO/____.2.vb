@@ -443,10 +443,10 @@ Partial Public Class 试卷打印
         Dim QB As Integer
         QB = (DyYe - 1) * MY一页N题 + 1
         Dim ZM As Integer
-        If QB + My题.Zs - 1 > My题.Zs Then
+        If QB + MY一页N题 - 1 > My题.Zs Then
             ZM = My题.Zs
         Else
-            ZM = QB + My题.Zs - 1
+            ZM = QB + MY一页N题 - 1
         End If
 
         For i = QB To ZM
