@@ -146,6 +146,9 @@ Class 棋盘图像数据_19
         Dim w As UInt32 = p2.X - p1.X
         Dim h As UInt32 = p2.Y - p1.Y
         GG.DrawImage(Bmp, New Rectangle(左边距 - Gzd, 上边距 - aGzd, p2.X - p1.X, p2.Y - p1.Y), New Rectangle(p1.X, p1.Y, p2.X - p1.X, p2.Y - p1.Y), GraphicsUnit.Pixel)
+        MyPen1.Dispose()
+        g.Dispose()
+        Bmp.Dispose()
     End Sub
 
     Public Sub HQP_11(ByRef g As Graphics)
@@ -257,7 +260,7 @@ Class 棋盘图像数据_19
     ''' characters draw nothing.
     ''' </summary>
     Private Sub H数字(Pp As Point, sz As String, HB As Integer, ByRef g As Graphics)
-        Dim Bh As SolidBrush = New SolidBrush(Color.White)
+        Dim Bh As SolidBrush
         If HB = 1 Then
             Bh = New SolidBrush(Color.White)
         Else
@@ -283,6 +286,7 @@ Class 棋盘图像数据_19
                     f = New Font("宋体", size)
                 End If
                 g.DrawString(sz, f, Bh, rect)
+                f.Dispose()
             Case 2
                 Dim rect As RectangleF = New RectangleF(Pp.X + x, Pp.Y + x * 1.6, 格大小, 格大小 - x)
                 Dim size As Single
@@ -299,6 +303,7 @@ Class 棋盘图像数据_19
                     f = New Font("宋体", size)
                 End If
                 g.DrawString(sz, f, Bh, rect)
+                f.Dispose()
             Case 3
                 Dim rect As RectangleF = New RectangleF(Pp.X - x * 0, Pp.Y + x * 2, 格大小 + x, 格大小 - x * 2)
                 Dim size As Single
@@ -310,8 +315,10 @@ Class 棋盘图像数据_19
                 Dim f As Font = New Font("sysyetm", size)
 
                 g.DrawString(sz, f, Bh, rect)
+                f.Dispose()
 
         End Select
+        Bh.Dispose()
 
     End Sub
     ''' <summary>
@@ -354,6 +361,8 @@ Class 棋盘图像数据_19
         Dim f As Font = New Font("宋体", nsys)
 
         g.DrawString(s, f, Bh, rect1)
+        f.Dispose()
+        Bh.Dispose()
 
     End Sub
     ''' <summary>
@@ -480,12 +489,13 @@ Class 棋盘图像数据_19
     Function 带回星位(ByVal XX() As Integer, ByVal YY() As Integer, ByVal Dx As Integer) As Integer
         Dim xWz As Integer
         Dim tXw As Integer
-        ' xWz is the centre line on odd sizes and 0 on even ones, where no centre point is added.
+        ' xWz is the centre line on odd sizes and 0 on even ones, where no centre or side point is
+        ' added.
         If Dx Mod 2 = 1 Then xWz = Dx \ 2 + 1 Else xWz = 0
         tXw = 0
         ' Sizes below 9 get only a centre. 9 and 10 use the third lines, 11 to 14 the fourth
-        ' lines, and 15 and up add side points. For 19 this gives corners at 4 and 16 plus sides
-        ' and centre at 10: nine points.
+        ' lines, and odd sizes from 15 up add side points. For 19 this gives corners at 4 and 16
+        ' plus sides and centre at 10: nine points.
         If Dx < 9 Then  '小于9空和中心
             If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = xWz
             Return tXw
@@ -508,10 +518,10 @@ Class 棋盘图像数据_19
             tXw += 1 : XX(tXw) = 4 : YY(tXw) = Dx - 3
             tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = 4
             tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = Dx - 3
-            tXw += 1 : XX(tXw) = 4 : YY(tXw) = xWz
-            tXw += 1 : XX(tXw) = xWz : YY(tXw) = 4
-            tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = xWz
-            tXw += 1 : XX(tXw) = xWz : YY(tXw) = Dx - 3
+            If xWz > 0 Then tXw += 1 : XX(tXw) = 4 : YY(tXw) = xWz
+            If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = 4
+            If xWz > 0 Then tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = xWz
+            If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = Dx - 3
             If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = xWz
             Return tXw
         End If
