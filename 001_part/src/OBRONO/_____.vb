@@ -287,6 +287,10 @@ Public Class 一个参考图
                 Kgg(x, y) = Lsg(x, y)
             Next
         Next
+        For x = 1 To 100
+            If 劫X(x) <> 0 Then 劫X(x) = 换黑白全部单个子(劫X(x))
+            If 劫Y(x) <> 0 Then 劫Y(x) = 换黑白全部单个子(劫Y(x))
+        Next
     End Sub
 
     Public Function is空题() As Boolean
@@ -509,6 +513,8 @@ Public Class 一个参考图
 
         棋盘大小 = 19
 
+        ' Number 1 may still be open from a read that stopped on a malformed field.
+        FileClose(1)
         FileOpen(1, F, OpenMode.Input)
         Dim bb As Integer
         Input(1, bb)
@@ -543,6 +549,9 @@ Public Class 一个参考图
         Cx = 0
         Dim Js As Integer
         Js = 0
+        ' The ko lists start empty, so no pair of the diagram held before survives the load.
+        ReDim 劫X(200)
+        ReDim 劫Y(200)
 
         ' Example: the line "5 , 7 , 12 , 0" gives 劫X(1)=5 and 劫X(2)=7, and both get 劫Y=12. So
         ' every entry in a group shares the last value before the 0.
