@@ -243,6 +243,8 @@ Public Class 棋盘GG_N路
     Sub 由文件初始化(ByVal F As String, ByVal 棋盘Size As Byte)
         If YFile.FClass.IsFileOk(F) = False Then Exit Sub
         Dim ls As String
+        ' Number 1 may still be open from a read that found the file empty.
+        FileClose(1)
         FileOpen(1, F, OpenMode.Input)
         Input(1, ls)
         FileClose(1)
@@ -606,7 +608,7 @@ Public Class 纯棋串
     End Sub
     Sub 左移()
         For i = 1 To Zs
-            X(i) -= 1
+            If X(i) > 0 Then X(i) -= 1
             If X(i) < 0 Then X(i) = 0
         Next
     End Sub
@@ -618,14 +620,14 @@ Public Class 纯棋串
     End Sub
     Sub 上移()
         For i = 1 To Zs
-            Y(i) -= 1
+            If Y(i) > 0 Then Y(i) -= 1
             If Y(i) < 0 Then Y(i) = 0
         Next
     End Sub
     Sub 下移()
         For i = 1 To Zs
             Y(i) += 1
-            If Y(i) < 0 Then Y(i) = 0
+            If Y(i) > 20 Then Y(i) = 0
         Next
     End Sub
     ''' <summary>
