@@ -363,6 +363,8 @@ Partial Public Class 试卷打印
 
             ZifuLayout = New RectangleF(标题框.X + Z宽高P.X * 试卷边 * 0.2, 标题框.Y + Z宽高P.Y * 0.25 * 0.63, Z宽高P.X * 试卷边, 50)
             G.DrawString("题", tttF, CBrush, ZifuLayout)
+            tttF.Dispose()
+            CBrush.Dispose()
 
 
         Next
@@ -468,7 +470,9 @@ Partial Public Class 试卷打印
             LL.PutH(j, 0)
         Loop
         ' At most three names are shown; " ...." marks that more exist.
-        If 排序.串zs = 1 Then
+        If 排序.串zs = 0 Then
+            Return ""
+        ElseIf 排序.串zs = 1 Then
             Return 排序.GetStr(1)
         ElseIf 排序.串zs = 2 Then
             Return 排序.GetStr(1) + " " + 排序.GetStr(2)
