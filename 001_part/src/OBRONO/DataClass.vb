@@ -243,11 +243,12 @@ Public Class 棋盘GG_N路
     Sub 由文件初始化(ByVal F As String, ByVal 棋盘Size As Byte)
         If YFile.FClass.IsFileOk(F) = False Then Exit Sub
         Dim ls As String
-        ' Number 1 may still be open from a read that found the file empty.
-        FileClose(1)
         FileOpen(1, F, OpenMode.Input)
+        Try
         Input(1, ls)
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         ' CInt keeps Byte times Byte from overflowing, since 19 * 19 = 361 exceeds 255. A string
         ' shorter than Size² leaves the board unchanged.
         If Len(ls) < CInt(棋盘Size) * 棋盘Size Then Exit Sub

@@ -513,9 +513,8 @@ Public Class 一个参考图
 
         棋盘大小 = 19
 
-        ' Number 1 may still be open from a read that stopped on a malformed field.
-        FileClose(1)
         FileOpen(1, F, OpenMode.Input)
+        Try
         Dim bb As Integer
         Input(1, bb)
         If bb < 0 Then
@@ -581,7 +580,9 @@ Public Class 一个参考图
         Loop
         劫整理()
 
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
     End Sub
 
