@@ -244,8 +244,11 @@ Public Class 棋盘GG_N路
         If YFile.FClass.IsFileOk(F) = False Then Exit Sub
         Dim ls As String
         FileOpen(1, F, OpenMode.Input)
+        Try
         Input(1, ls)
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         ' CInt keeps Byte times Byte from overflowing, since 19 * 19 = 361 exceeds 255. A string
         ' shorter than Size² leaves the board unchanged.
         If Len(ls) < CInt(棋盘Size) * 棋盘Size Then Exit Sub
@@ -606,7 +609,7 @@ Public Class 纯棋串
     End Sub
     Sub 左移()
         For i = 1 To Zs
-            X(i) -= 1
+            If X(i) > 0 Then X(i) -= 1
             If X(i) < 0 Then X(i) = 0
         Next
     End Sub
@@ -618,14 +621,14 @@ Public Class 纯棋串
     End Sub
     Sub 上移()
         For i = 1 To Zs
-            Y(i) -= 1
+            If Y(i) > 0 Then Y(i) -= 1
             If Y(i) < 0 Then Y(i) = 0
         Next
     End Sub
     Sub 下移()
         For i = 1 To Zs
             Y(i) += 1
-            If Y(i) < 0 Then Y(i) = 0
+            If Y(i) > 20 Then Y(i) = 0
         Next
     End Sub
     ''' <summary>

@@ -363,6 +363,8 @@ Partial Public Class 试卷打印
 
             ZifuLayout = New RectangleF(标题框.X + Z宽高P.X * 试卷边 * 0.2, 标题框.Y + Z宽高P.Y * 0.25 * 0.63, Z宽高P.X * 试卷边, 50)
             G.DrawString("题", tttF, CBrush, ZifuLayout)
+            tttF.Dispose()
+            CBrush.Dispose()
 
 
         Next
@@ -443,10 +445,10 @@ Partial Public Class 试卷打印
         Dim QB As Integer
         QB = (DyYe - 1) * MY一页N题 + 1
         Dim ZM As Integer
-        If QB + My题.Zs - 1 > My题.Zs Then
+        If QB + MY一页N题 - 1 > My题.Zs Then
             ZM = My题.Zs
         Else
-            ZM = QB + My题.Zs - 1
+            ZM = QB + MY一页N题 - 1
         End If
 
         For i = QB To ZM
@@ -468,7 +470,9 @@ Partial Public Class 试卷打印
             LL.PutH(j, 0)
         Loop
         ' At most three names are shown; " ...." marks that more exist.
-        If 排序.串zs = 1 Then
+        If 排序.串zs = 0 Then
+            Return ""
+        ElseIf 排序.串zs = 1 Then
             Return 排序.GetStr(1)
         ElseIf 排序.串zs = 2 Then
             Return 排序.GetStr(1) + " " + 排序.GetStr(2)
