@@ -259,6 +259,8 @@ Public Class Part002Tests
             Assert.Equal("一气提", F.LabelTx.Text)
             Assert.Equal("3", F.TextBox1.Text)
             Assert.Equal("1", F.Label1.Text)
+            Amain.MyQj.当前库检索.退1()
+            Assert.Equal(3, Amain.MyQj.当前库检索.Get指针当前题())
         End Using
     End Sub
 

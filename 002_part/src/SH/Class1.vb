@@ -66,9 +66,10 @@ Public Class 库检索
 		If 指针 < Z检索总数 Then 指针 += 1
 	End Sub
 	Public Sub 退1()
-		If 指针 > 0 Then 指针 -= 1
+		If 指针 > 1 Then 指针 -= 1
 	End Sub
 	Public Function Get指针当前题() As Integer
+		If 指针 > Z检索总数 Then Return 0
 		Get指针当前题 = 检索(指针)
 	End Function
 	''' <summary>
