@@ -160,6 +160,41 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
+    ''' SGF import puts a problem's stones on 题g; a file it cannot read throws and leaves file
+    ''' number 1 free for the next import. 上移 moves the stones of row 19 to row 18.
+    ''' </summary>
+    <Fact>
+    Public Sub SGF导入与上移()
+        Dim D As String = 新目录()
+        IO.File.WriteAllText(IO.Path.Combine(D, "坏.sgf"), "(;AB[zz])")
+        IO.File.WriteAllText(IO.Path.Combine(D, "好.sgf"), "(;AB[aa]AW[ba](;B[ab]))")
+        Dim T As New SH.死活题
+        Assert.ThrowsAny(Of Exception)(Sub() T.SGF格式导入题目(IO.Path.Combine(D, "坏.sgf")))
+        T = New SH.死活题
+        T.SGF格式导入题目(IO.Path.Combine(D, "好.sgf"))
+        Assert.Equal({-99, -100}, {T.题g(1, 1), T.题g(2, 1)})
+        T.题g(5, 19) = -99
+        T.上移()
+        Assert.Equal(-99, T.题g(5, 18))
+    End Sub
+
+    ''' <summary>
+    ''' Under code page 936 (zh-CN) a first-level character takes its initial from the ranges, a
+    ''' second-level one from the table: 亍 (D8A1) is the table's first entry, c.
+    ''' </summary>
+    <Fact>
+    Public Sub 汉字转拼音首字母()
+        Dim Alt = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("zh-CN")
+        Try
+            Assert.Equal("ZW", 死活题打印.Yu.Str.汉字串转拼音("中文"))
+            Assert.Equal("c", 死活题打印.Yu.Str.单个汉字转拼音("亍"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Alt
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Dark points (every second pixel) of the preview page in the given rectangle.
     ''' </summary>
     Private Shared Function 黑点(ByVal F As Form打印模拟, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer) As Integer

@@ -75,6 +75,7 @@ Public Class 死活题
         Dim 定先 As Boolean
         Dim Yao As Boolean
         FileOpen(1, Fi, OpenMode.Binary)
+        Try
 
         Dec = ""
         Dec2 = ""
@@ -145,7 +146,9 @@ Public Class 死活题
         ' colour is swapped so the first solution move counts as Black's.
         If Hei先 = False Then 换题g黑白()
 
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
 
 
 
@@ -268,7 +271,7 @@ Public Class 死活题
         Dim X, Y As Integer
         Dim Zs As Integer
         Zs = 0
-        For X = 1 To 10
+        For X = 1 To 9
             For Y = 11 To 19
                 If 题g(X, Y) <> 0 Then Zs += 1
             Next
@@ -380,7 +383,7 @@ Public Class 死活题
 
 
         For X = 1 To 19
-            For Y = 2 To 18
+            For Y = 2 To 19
                 BackG(X, Y - 1) = 题g(X, Y)
             Next
         Next
