@@ -315,11 +315,14 @@ Public Class Part002Tests
             F.Show()
             F.TextBox1.Text = "1,3,5,7,9,11,13"
             F.RadioButton2.PerformClick()
+            F.ToolStripButton5.PerformClick()
             For Page = 1 To 2
+                答(Sub() 点(F.Label大小), "20")
                 Dim Pdf = 取打印(Sub() 答(Sub() F.ToolStripButton11.PerformClick(), ""))
                 Assert.Single(Pdf)
                 Assert.Equal(1, PDF页数(Pdf(0)))
                 Assert.Equal(Page, Amain.MyQjC.已经打印页)
+                Assert.Equal("20", F.Label大小.Text)
                 F.Button7.PerformClick()
             Next
             Assert.Equal(2, 答(Sub()

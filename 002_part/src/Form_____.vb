@@ -45,7 +45,7 @@ Partial Public Class Form打印模拟
             e.HasMorePages = False
             Exit Sub
         End If
-        画_Auto(True, N_No)
+        画_Auto(Amain.MyQjC.Is无界面, N_No)
         Dim 页 As New 佳弈作业打印.Yu.打印页(e)
         打印一页(页.Pe, DyYe)
         ' Counted before the next-page decision, so every page sent to the printer counts against
@@ -321,15 +321,14 @@ Partial Public Class Form打印模拟
         Dim MZs As Integer '多少个
         Dim N起点 As Integer
         N起点 = Get本页起步题数()
-        ' Scans problems from index 1 through n*X*Y+1, capped at the count. On page 2 of a 2*3
-        ' layout N起点 is 7 and MZs is 13, so the size fits the largest diagram among problems 1 to
-        ' 13, not only this page's.
-        MZs = MyYP.X * MyYP.Y + N起点
+        ' Scans this page's problems, capped at the count. On page 2 of a 2*3 layout N起点 is 7 and
+        ' MZs is 12, so the size fits the largest diagram among problems 7 to 12.
+        MZs = MyYP.X * MyYP.Y + N起点 - 1
         If My题.Zs < MZs Then MZs = My题.Zs
         Dim Int格X, Int格Y As Integer
         Int格X = 0 : Int格Y = 0
         Dim PP As 佳弈作业打印.Yu.PSingLe
-        For Ti = 1 To MZs
+        For Ti = N起点 To MZs
             Ti题 = New SH.死活题(Amain.MyQj.当前死活库.题J(My题.GetH(Ti)))
             Ti图 = Ti题.Get参考图()
             PP = Ti图.Get打印格数含劫()
@@ -771,6 +770,9 @@ Partial Public Class Form打印模拟
         ' PrintPage advances DyYe, so it must restart at 1 for each print job.
         DyYe = 1
         My打印机.Print()
+        ' Printing lays out each page it prints and blanks PictureBox1, so the shown page comes back.
+        画_Auto(False, Get本页起步题数())
+        重画()
         MsgBox("完成打印！")
 
     End Sub
