@@ -29,7 +29,7 @@ Public Class FormGet棋手名
         If e.KeyCode = Keys.Up Then
             If ListBox1.SelectedIndex > 0 Then
                 ListBox1.SelectedIndex = ListBox1.SelectedIndex - 1
-            ElseIf ListBox1.SelectedIndex < ListBox1.Items.Count Then
+            ElseIf ListBox1.SelectedIndex < 0 And ListBox1.Items.Count > 0 Then
                 ListBox1.SelectedIndex = ListBox1.SelectedIndex + 1
             End If
 

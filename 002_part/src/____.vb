@@ -51,9 +51,9 @@ Module Amain
         Else
             MyQjC.Is无界面 = True
             For i = 1 To Dzs
-                If D(i) > 0 Then
+                If Val(D(i)) > 0 Then
                     MyQjC.图zs += 1
-                    MyQjC.图号H(MyQjC.图zs) = D(i)
+                    MyQjC.图号H(MyQjC.图zs) = Val(D(i))
                 End If
             Next
         End If

@@ -46,7 +46,7 @@ Public Class 死活库
         Next
         FileClose(1)
 
-        is修改过 = True
+        is修改过 = False
     End Sub
     Function 从H题开始返回库中重题数(H As Integer, OldH As Integer) As Integer
         For i = H To Z总数

@@ -82,6 +82,9 @@ Public Class 表格
         If Y = 1 And (P.Y - Top - 标题高) < 0 Then
             Y = 0
         End If
+        If X = 1 And (P.X - Left) < 0 Then
+            X = 0
+        End If
         Dim J As Point = New Point(X, Y)
         Return J
     End Function
