@@ -238,6 +238,20 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
+    ''' BD19 keeps the last point (19,19) when packed and unpacked, also through its Long form.
+    ''' </summary>
+    <Fact>
+    Public Sub BD19往返保留右下角()
+        Dim G(19, 19) As Integer, G2(19, 19) As Integer, G3(19, 19) As Integer, L(9) As Long
+        G(19, 19) = -1 : G2(19, 19) = 1 : G3(19, 19) = 1
+        Dim B As New 死活题打印.Zx.BD19(G)
+        B.带回棋盘_19(G2)
+        B.带回Long数组(L)
+        Call New 死活题打印.Zx.BD19(L(1), L(2), L(3), L(4), L(5), L(6), L(7), L(8), L(9), L(0)).带回棋盘_19(G3)
+        Assert.Equal({-1, -1}, {G2(19, 19), G3(19, 19)})
+    End Sub
+
+    ''' <summary>
     ''' Dark points (every second pixel) of the preview page in the given rectangle.
     ''' </summary>
     Private Shared Function 黑点(ByVal F As Form打印模拟, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer, ByVal H As Integer) As Integer

@@ -1,7 +1,8 @@
 Namespace Zx
 
 ''' <summary>
-''' A 19×19 board packed into AA(1)..AA(9). AA(0) is unused.
+''' A 19×19 board packed into AA(1)..AA(9); the last point (19,19), cell 361, is kept in AA(0)
+''' as its digit 0..2.
 ''' </summary>
 Public Class BD19
 	Public AA(9) As ULong
@@ -17,8 +18,9 @@ Public Class BD19
 	''' <summary>
 	''' Expects the sign-magnitude values from 带回Long数组, so the two round-trip.
 	''' </summary>
-	Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long)
+	Sub New(ByVal A1 As Long, ByVal A2 As Long, ByVal A3 As Long, ByVal A4 As Long, ByVal A5 As Long, ByVal A6 As Long, ByVal A7 As Long, ByVal A8 As Long, ByVal A9 As Long, Optional ByVal A0 As Long = 0)
 		'由 64 位变 ulong
+		AA(0) = LongToUlong(A0)
 		AA(1) = LongToUlong(A1)
 		AA(2) = LongToUlong(A2)
 		AA(3) = LongToUlong(A3)
@@ -104,11 +106,11 @@ Public Class BD19
 	End Sub
 
 	''' <summary>
-	''' BB needs index 9.
+	''' BB needs indices 0..9.
 	''' </summary>
 	Public Sub 带回Long数组(ByVal BB() As Long)
 		Dim I As Integer
-		For I = 1 To 9
+		For I = 0 To 9
 			BB(I) = UlongToLong(AA(I))
 		Next I
 	End Sub
@@ -131,8 +133,7 @@ Public Class BD19
 					i = lsg(j, k)
 				End If
 
-				' Nine blocks of 40 hold 360 cells. i2 = 361, the cell (19,19), matches no case
-				' and is not stored.
+				' Nine blocks of 40 hold 360 cells; i2 = 361, the cell (19,19), goes into AA(0).
 				Select Case i2
 					Case 1 To 40
 						d1(i2) = i
@@ -152,6 +153,8 @@ Public Class BD19
 						d8(i2 - 280) = i
 					Case 321 To 360
 						d9(i2 - 320) = i
+					Case 361
+						AA(0) = i
 				End Select
 			Next k
 		Next j
@@ -169,8 +172,7 @@ Public Class BD19
 		For j = 1 To 19
 			For k = 1 To 19
 				i2 += 1
-				' Cell (19,19) matches no case and keeps its incoming value, though a 2 there
-				' still becomes -1 below.
+				' Cell (19,19) comes from AA(0).
 				Select Case i2
 					Case 1 To 40
 						lsg(j, k) = d1(i2)
@@ -190,6 +192,8 @@ Public Class BD19
 						lsg(j, k) = d8(i2 - 280)
 					Case 321 To 360
 						lsg(j, k) = d9(i2 - 320)
+					Case 361
+						lsg(j, k) = AA(0)
 				End Select
 				If lsg(j, k) = 2 Then lsg(j, k) = -1
 			Next k
