@@ -357,6 +357,23 @@ Public Class Part002Tests
     End Sub
 
     ''' <summary>
+    ''' In the type picker each Up on the focused list moves the selection one item.
+    ''' </summary>
+    <Fact>
+    Public Sub 题型选择框上键()
+        开库()
+        Using F As New FormGet棋手名
+            F.Show()
+            F.ListBox1.Focus()
+            F.ListBox1.SelectedIndex = 2
+            ' The key reaches the list box's window as a WM_KEYDOWN, as from the keyboard.
+            Dim 窗口过程 = GetType(ListBox).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            窗口过程.Invoke(F.ListBox1, {Message.Create(F.ListBox1.Handle, &H100, New IntPtr(Keys.Up), IntPtr.Zero)})
+            Assert.Equal(1, F.ListBox1.SelectedIndex)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' With 2 pages allowed on the command line (-1 2), 打印 prints page 1 and, after >>, page 2
     ''' and counts them; the presses after that would pass the allowance and are refused, and the
     ''' pass file takes back the 2 pages printed.

@@ -32,6 +32,8 @@ Public Class FormGet棋手名
             ElseIf ListBox1.SelectedIndex < 0 And ListBox1.Items.Count > 0 Then
                 ListBox1.SelectedIndex = ListBox1.SelectedIndex + 1
             End If
+            ' Handled keeps a focused list box from moving the selection a second step.
+            e.Handled = True
 
         End If
     End Sub

@@ -684,11 +684,11 @@ Public Class 纯棋串
         Return N
     End Function
     ''' <summary>
-    ''' Only coordinates 1 to 18 pass.
+    ''' Only coordinates 1 to 19 pass.
     ''' </summary>
     Function IsOK数据(ByVal H) As Boolean
-        If X(H) <= 0 Or X(H) >= 19 Then Return False
-        If Y(H) <= 0 Or Y(H) >= 19 Then Return False
+        If X(H) <= 0 Or X(H) >= 20 Then Return False
+        If Y(H) <= 0 Or Y(H) >= 20 Then Return False
         Return True
     End Function
 

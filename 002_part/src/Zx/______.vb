@@ -3,7 +3,7 @@ Namespace Zx
 Module 棋盘数据压缩
 	''' <summary>
 	''' Sign-magnitude, not a bit copy: -5 becomes 2^63 + 5, and UlongToLong turns that back into
-	''' -5.
+	''' -5. Long.MinValue stands for 2^63 itself.
 	''' </summary>
 	Public Function LongToUlong(ByVal B As Long) As ULong
 		Dim Lim As ULong = 9223372036854775808UL
@@ -11,6 +11,8 @@ Module 棋盘数据压缩
 		If B >= 0 Then
 			A = B
 			LongToUlong = A
+		ElseIf B = Long.MinValue Then
+			LongToUlong = Lim
 		Else
 			A = (B * -1) + Lim
 			LongToUlong = A
@@ -20,9 +22,11 @@ Module 棋盘数据压缩
 	Public Function UlongToLong(ByVal B As ULong) As Long
 		Dim Lim As ULong = 9223372036854775808UL
 		Dim A As Long
-		If B <= Lim Then
+		If B < Lim Then
 			A = B
 			UlongToLong = A
+		ElseIf B = Lim Then
+			UlongToLong = Long.MinValue
 		Else
 			A = (B - Lim) * -1
 			UlongToLong = A
