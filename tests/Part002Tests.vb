@@ -366,9 +366,7 @@ Public Class Part002Tests
             F.Show()
             F.ListBox1.Focus()
             F.ListBox1.SelectedIndex = 2
-            ' The key reaches the list box's window as a WM_KEYDOWN, as from the keyboard.
-            Dim 窗口过程 = GetType(ListBox).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            窗口过程.Invoke(F.ListBox1, {Message.Create(F.ListBox1.Handle, &H100, New IntPtr(Keys.Up), IntPtr.Zero)})
+            列表按键(F.ListBox1, Keys.Up)
             Assert.Equal(1, F.ListBox1.SelectedIndex)
         End Using
     End Sub

@@ -54,4 +54,12 @@ Module 测试环境
         End Using
     End Function
 
+    ''' <summary>
+    ''' A key pressed on a focused list box: a WM_KEYDOWN to its window, as from the keyboard.
+    ''' </summary>
+    Sub 列表按键(ByVal L As ListBox, ByVal K As Keys)
+        Dim 窗口过程 = GetType(ListBox).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        窗口过程.Invoke(L, {Message.Create(L.Handle, &H100, New IntPtr(K), IntPtr.Zero)})
+    End Sub
+
 End Module

@@ -518,10 +518,11 @@ Class 棋盘图像数据_19
             tXw += 1 : XX(tXw) = 4 : YY(tXw) = Dx - 3
             tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = 4
             tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = Dx - 3
-            If xWz > 0 Then tXw += 1 : XX(tXw) = 4 : YY(tXw) = xWz
-            If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = 4
-            If xWz > 0 Then tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = xWz
-            If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = Dx - 3
+            If xWz = 0 Then Return tXw
+            tXw += 1 : XX(tXw) = 4 : YY(tXw) = xWz
+            tXw += 1 : XX(tXw) = xWz : YY(tXw) = 4
+            tXw += 1 : XX(tXw) = Dx - 3 : YY(tXw) = xWz
+            tXw += 1 : XX(tXw) = xWz : YY(tXw) = Dx - 3
             If xWz > 0 Then tXw += 1 : XX(tXw) = xWz : YY(tXw) = xWz
             Return tXw
         End If

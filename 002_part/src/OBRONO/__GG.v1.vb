@@ -54,8 +54,9 @@ Public Class 棋盘GG
             Dim LSP As P19 = p.四周(i)
             If LSP.IsOver = False Then
                 ' A result of 1 means a lone stone without liberties, more means a larger group.
-                If g(LSP.X, LSP.Y) = HB * -1 And is没气(LSP.X, LSP.Y) > 0 Then
-                    If CZS = 1 Or is没气(LSP.X, LSP.Y) > 1 Then
+                Dim 死子数 As Integer = is没气(LSP.X, LSP.Y)
+                If g(LSP.X, LSP.Y) = HB * -1 And 死子数 > 0 Then
+                    If CZS = 1 Or 死子数 > 1 Then
                         g(xi, yi) = 0
                         Return New Point(0, 0)
                     End If
