@@ -17,7 +17,7 @@ Public Class 题库服务器夹具
         Dim Port As Integer = CType(L.LocalEndpoint, Net.IPEndPoint).Port
         L.Stop()
         地址 = "http://127.0.0.1:" & Port & "/"
-        Dim S As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "题库服务器.exe") & """ " & Port & " """ & 目录 & """")
+        Dim S As New Diagnostics.ProcessStartInfo("mono", """" & IO.Path.Combine(测试目录(), "题库服务器.exe") & """ " & Port & " """ & 目录 & """")
         S.UseShellExecute = False
         S.RedirectStandardOutput = True
         P = Diagnostics.Process.Start(S)
@@ -408,8 +408,8 @@ Public Class Part003Tests
         Dim 中心 = Function(D As Form) CType(CType(D.Controls("PictureBox1"), PictureBox).Image, Bitmap).GetPixel(D.Controls("PictureBox1").Width \ 2, D.Controls("PictureBox1").Height \ 2)
         ' Sub Main takes the frames from beside the entry program, here the test runner.
         运行({Sub(F)
-                 AMain.MyQjF.胜利动画目录文件名 = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "动画", "胜利")
-                 AMain.MyQjF.失败动画目录文件名 = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "动画", "失败")
+                 AMain.MyQjF.胜利动画目录文件名 = IO.Path.Combine(测试目录(), "动画", "胜利")
+                 AMain.MyQjF.失败动画目录文件名 = IO.Path.Combine(测试目录(), "动画", "失败")
              End Sub,
              Sub(F) F.ToolStripButton3.PerformClick()},
              Function(D)

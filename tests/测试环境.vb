@@ -2,8 +2,15 @@
 ''' Paths the tests share: the repository root, a fresh scratch folder and the printer's PDF folder.
 ''' </summary>
 Module 测试环境
+    ''' <summary>
+    ''' The folder of Tests.dll, where the parts' programs and files are copied.
+    ''' </summary>
+    Function 测试目录() As String
+        Return IO.Path.GetDirectoryName(GetType(测试环境).Assembly.Location)
+    End Function
+
     Function 仓库目录() As String
-        Dim D As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim D As New IO.DirectoryInfo(测试目录())
         Do Until IO.Directory.Exists(IO.Path.Combine(D.FullName, "001_part"))
             D = D.Parent
         Loop
