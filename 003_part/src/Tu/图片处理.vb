@@ -3,7 +3,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Drawing.Graphics
 
 Namespace Tu
-Module Module1
+Module 图片处理
 
     ''' <summary>
     ''' Copies the pp.X by pp.Y region whose top-left corner is p; both rectangles are the same

@@ -1,5 +1,5 @@
 Option Strict Off
-Imports 围棋题目.tu.Module1
+Imports 围棋题目.Tu.图片处理
 Namespace OBRONO
 Class F劫
     Public Left% '左边背景宽度
