@@ -1,6 +1,4 @@
 Imports 佳弈作业打印.ZT.Amain
-Imports 佳弈作业打印.Zx.GG_小盘
-Imports 佳弈作业打印.MyC
 Namespace SH
 Public Class 死活题
 
