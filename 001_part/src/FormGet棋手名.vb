@@ -218,15 +218,15 @@ Public Class FormGet棋手名
     ''' CheckedChanged fires for the button being unchecked and for the one being checked, so 列表
     ''' runs twice per switch. That is harmless because 列表 always rebuilds from scratch.
     ''' </summary>
-    Private Sub RadioButton收气技巧_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton收气.CheckedChanged
+    Private Sub RadioButton收气_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton收气.CheckedChanged
         Call 列表()
     End Sub
 
-    Private Sub RadioButton一气_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton吃子.CheckedChanged
+    Private Sub RadioButton吃子_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton吃子.CheckedChanged
         Call 列表()
     End Sub
 
-    Private Sub RadioButton吃住技巧_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton基础技巧.CheckedChanged
+    Private Sub RadioButton基础技巧_CheckedChanged(sender As Object, e As System.EventArgs) Handles RadioButton基础技巧.CheckedChanged
         Call 列表()
     End Sub
 
