@@ -602,20 +602,20 @@ Public Class 官子题
     End Function
     Private Function IsSameGG_模糊版(g1(,) As Integer, g2(,) As Integer) As Boolean
         Dim K As Integer = 0
-        Dim 空点不同数 As Integer = 0
+        Dim 相同子数 As Integer = 0
         For Xi As Integer = 1 To 13
             For Yi As Integer = 1 To 13
                 If g1(Xi, Yi) <> g2(Xi, Yi) Then
                     K += 1
                 Else
-                    If g1(Xi, Yi) <> 0 Then 空点不同数 += 1
+                    If g1(Xi, Yi) <> 0 Then 相同子数 += 1
                 End If
             Next
         Next
         ' The second counter holds points where both boards agree and have a stone. The boards
         ' count as alike when the mismatches times five stay below it: 3 mismatches and 16 shared
         ' stones gives 15 < 16.
-        If K * 5 < 空点不同数 Then Return True
+        If K * 5 < 相同子数 Then Return True
         Return False
     End Function
     Private Function QiziS(gg(,) As Integer) As Integer
