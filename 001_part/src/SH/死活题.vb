@@ -507,7 +507,7 @@ Public Class 死活题
             Next
         Next
         '清空所有解答
-        Dim bcdd As Byte, e9 As Integer = 0, e0 As Integer = 0
+        Dim bcdd As Byte, Xi As Integer = 0, Yi As Integer = 0
         解答(1).Zs = 0 : 解答(2).Zs = 0 : 解答(3).Zs = 0 : 解答(4).Zs = 0 : 解答(5).Zs = 0
         解答zs = 1
         Dim S As Integer = 0
@@ -522,18 +522,18 @@ Public Class 死活题
             ' Each byte holds X + Y*15, e.g. 63 gives X 3 and Y 4. An X part of 14 is the
             ' separator between answers, and a zero part ends the list.
             bcdd = BB(S - 1)
-            e9 = 解压X(bcdd, 15)
-            e0 = 解压Y(bcdd, 15)
+            Xi = 解压X(bcdd, 15)
+            Yi = 解压Y(bcdd, 15)
             '空解答
-            If e9 = 0 Or e0 = 0 Then Exit Do
+            If Xi = 0 Or Yi = 0 Then Exit Do
             '-----------------------------------
-            If e9 = 14 Then
+            If Xi = 14 Then
                 解答zs += 1
             Else
                 解答(解答zs).Zs += 1
-                Dim Y As Integer = 解答(解答zs).Zs
-                解答(解答zs).X(Y) = e9
-                解答(解答zs).Y(Y) = e0
+                Dim De As Integer = 解答(解答zs).Zs
+                解答(解答zs).X(De) = Xi
+                解答(解答zs).Y(De) = Yi
             End If
         Loop
     End Sub
