@@ -63,14 +63,10 @@ Class 棋盘图像数据_19
         Return 格大小 * (棋盘大小 + 0.2)
     End Function
     Function GetP1() As Point
-        Dim p1 As Point
-        p1 = New Point(Dx1, Dy1)
-        Return p1
+        Return New Point(Dx1, Dy1)
     End Function
     Function GetP2() As Point
-        Dim p1 As Point
-        p1 = New Point(Dx2, Dy2)
-        Return p1
+        Return New Point(Dx2, Dy2)
     End Function
 
     Public Sub HQPNew(ByRef g As Graphics)   '棋盘
@@ -215,19 +211,13 @@ Class 棋盘图像数据_19
         Return dp
     End Function
     Function 像素PointX加(p As Point, S As Single) As Point
-        Dim dp As New Point
-        dp = New Point(p.X + 格大小 * S, p.Y)
-        Return dp
+        Return New Point(p.X + 格大小 * S, p.Y)
     End Function
     Function 像素PointY加(p As Point, S As Single) As Point
-        Dim dp As New Point
-        dp = New Point(p.X, p.Y + 格大小 * S)
-        Return dp
+        Return New Point(p.X, p.Y + 格大小 * S)
     End Function
     Function 像素PointXY加(p As Point, SX As Single, SY As Single) As Point
-        Dim dp As New Point
-        dp = New Point(p.X + 格大小 * SX, p.Y + 格大小 * SY)
-        Return dp
+        Return New Point(p.X + 格大小 * SX, p.Y + 格大小 * SY)
     End Function
 
     Function 切割棋盘Point全棋盘Point(p As Point) As Point
@@ -251,9 +241,7 @@ Class 棋盘图像数据_19
     End Sub
     Private Sub H白子(Pp As Point, ByRef g As Graphics)
         g.FillEllipse(Brushes.White, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
-        Dim mypen As Pen
-        mypen = Pens.Black
-        g.DrawEllipse(mypen, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
+        g.DrawEllipse(Pens.Black, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
     End Sub
     ''' <summary>
     ''' HB 1 writes white, for a black stone. Any other value writes black. Strings of four or more
