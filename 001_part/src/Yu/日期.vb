@@ -31,41 +31,27 @@ Public Class 日期
     End Function
     Function GetDate() As Date
         Dim M As Date
-        Dim ZH As Date
         M = #1/1/1900#
 
-        ZH = DateAdd(DateInterval.Day, Int日期, M)
-        Return ZH
+        Return DateAdd(DateInterval.Day, Int日期, M)
     End Function
     Function Get年() As String
-        Dim T As Date
-        T = GetDate()
-        Return T.Year.ToString
+        Return GetDate().Year.ToString
     End Function
     Function Get年int() As Integer
-        Dim T As Date
-        T = GetDate()
-        Return T.Year
+        Return GetDate().Year
     End Function
     Function Get月() As String
-        Dim T As Date
-        T = GetDate()
-        Return T.Month.ToString
+        Return GetDate().Month.ToString
     End Function
     Function Get月int() As Integer
-        Dim T As Date
-        T = GetDate()
-        Return T.Month
+        Return GetDate().Month
     End Function
     Function Get日() As String
-        Dim T As Date
-        T = GetDate()
-        Return T.Day.ToString
+        Return GetDate().Day.ToString
     End Function
     Function Get日int() As Integer
-        Dim T As Date
-        T = GetDate()
-        Return T.Day
+        Return GetDate().Day
     End Function
     Sub 初始化Int(ByVal Yi As Integer, ByVal Mi As Integer, ByVal Di As Integer)
         Dim B As Date
@@ -239,9 +225,7 @@ Public Class 日期
 
     End Function
     Function 返回本月天数() As Integer
-        Dim C As Integer
-        C = Get月int()
-        Select Case C
+        Select Case Get月int()
             Case 1, 3, 5, 7, 8, 10, 12
                 Return 31
             Case 2
@@ -257,20 +241,12 @@ Public Class 日期
     End Function
 
     Function 返回今天星期几() As Integer
-        Dim B As DayOfWeek
-        B = GetDate.DayOfWeek
-
         ' DayOfWeek runs from Sunday 0 to Saturday 6.
-        Return B
+        Return GetDate.DayOfWeek
     End Function
     Function 返回本月某天星期几(ByVal d As Integer) As Integer
-        Dim B As Date
-        Dim C As DayOfWeek
         ' d must be a valid day of the current month, or New Date throws.
-        B = New Date(Get年int(), Get月int(), d)
-        C = B.DayOfWeek
-
-        Return C
+        Return New Date(Get年int(), Get月int(), d).DayOfWeek
     End Function
 End Class
 End Namespace
