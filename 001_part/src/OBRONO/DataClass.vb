@@ -335,8 +335,7 @@ Public Class 棋盘GG_N路
                 End If
             End If
         Next
-        Dim DD As New 棋盘GG_N路(lsg, 棋盘Size)
-        Return DD
+        Return New 棋盘GG_N路(lsg, 棋盘Size)
 
     End Function
     Function 返回下一子的提子数(ByVal xi As Integer, ByVal yi As Integer, ByVal HB As Integer, ByVal 棋盘Size As Byte) As Integer

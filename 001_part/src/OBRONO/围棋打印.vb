@@ -419,9 +419,7 @@ Partial Public Class 试卷打印
             Tx = 当前死活.Get参考图(True)
         End If
 
-        Dim S1 As Integer = 当前死活.自动判别大小_横()
-        Dim S2 As Integer = 当前死活.自动判别大小_竖()
-        自动调边(S1, S2, Tx)
+        自动调边(当前死活.自动判别大小_横(), 当前死活.自动判别大小_竖(), Tx)
 
         Return Tx
 

@@ -347,7 +347,7 @@ Public Class 死活库
         Return 题J(H).JD70
     End Function
     Sub meTO辅助()
-        Dim Nd As Integer, Ts As Integer, Tx As Integer, yyy As String
+        Dim Nd As Integer, Ts As Integer, Tx As Integer
         Dim Sname As String = "weldelix"
         ' Writes one line per problem to the file name with "f" appended. The fields are
         ' difficulty, hint, JD70 and name.
@@ -356,8 +356,7 @@ Public Class 死活库
             Nd = Get难度(i)
             Ts = Get提示(i)
             Tx = 题J(i).JD70
-            yyy = Nd.ToString + "," + Ts.ToString + "," + Tx.ToString + "," + Sname + vbNewLine
-            Print(5, yyy)
+            Print(5, Nd.ToString + "," + Ts.ToString + "," + Tx.ToString + "," + Sname + vbNewLine)
         Next
         FileClose(5)
         存盘()

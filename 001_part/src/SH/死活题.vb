@@ -683,8 +683,7 @@ Public Class 死活题
     End Function
     '-------------------------------------------------------------
     Public Sub 存盘加密版(LxK As 死活库, H As Integer)
-        Dim J As 字节死活_112 = MeTo字节()
-        LxK.Put死活字节(H, J)
+        LxK.Put死活字节(H, MeTo字节())
     End Sub
     Public Function MeTo字节() As 字节死活_112
         '*******************************************************
