@@ -497,15 +497,11 @@ Public Class 表格
     End Function
     Public Function GetPoint(ByVal Ge As Integer) As Point
         '传入个数计算其避开标题行的坐标
-        Dim p As Point
-        p = 单维格To双维格(Ge)
-        Return 由GePTo像数P(p)
+        Return 由GePTo像数P(单维格To双维格(Ge))
     End Function
     Public Function GetGe(ByVal P As Point) As Integer
 
-        Dim P1 As Point
-        P1 = 由像数PToGeP(P)
-        Return 双维格To单维格(P1)
+        Return 双维格To单维格(由像数PToGeP(P))
     End Function
     Public Function 双维格To单维格(ByVal P As Point) As Integer
         Return (P.Y - 1) * 宽格数 + P.X

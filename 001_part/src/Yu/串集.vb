@@ -12,8 +12,7 @@ Public Class 串集
         串组(串zs) = S
     End Sub
     Public Function 添加No重复(ByVal S As String) As Boolean
-        Dim C As Integer = IsHave(S)
-        If C > 0 Then Return False
+        If IsHave(S) > 0 Then Return False
         添加(S)
         Return True
     End Function

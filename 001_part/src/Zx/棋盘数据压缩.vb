@@ -278,14 +278,13 @@ Public Class BD9
     ''' </summary>
     Private Sub 换算成双维数组(ByVal lsg(,) As Integer, ByVal d1() As Integer, ByVal d2() As Integer)
         Dim fcol As Integer = 0
-        Dim r, c As Integer
+        Dim c As Integer
         Dim i, j As Integer
         For i = 1 To 9
             For j = 1 To 9
                 If i = 9 And j = 9 Then Continue For
                 fcol = fcol + 1
-                r = fcol
-                Select Case r
+                Select Case fcol
                     Case 1 To 40  '= 80最后一个棋位，未定义，为空棋盘
                         lsg(i, j) = d1(fcol)
                     Case 41 To 80
@@ -393,14 +392,13 @@ Public Class BD13
     ''' </summary>
     Private Sub 换算成双维数组(ByVal lsg(,) As Integer, ByVal d1() As Integer, ByVal d2() As Integer, ByVal d3() As Integer, ByVal d4() As Integer)
         Dim fcol As Integer = 0
-        Dim r, c As Integer
+        Dim c As Integer
         Dim i, j As Integer
         For i = 1 To 13
             For j = 1 To 13
                 If i >= 11 And j >= 11 Then Continue For
                 fcol = fcol + 1
-                r = fcol
-                Select Case r
+                Select Case fcol
                     Case 1 To 40
                         lsg(i, j) = d1(fcol)
                     Case 41 To 80
@@ -552,13 +550,12 @@ Public Class BD19
     End Sub
     Private Sub 换算成双维数组(ByVal lsg(,) As Integer, ByVal d1() As Integer, ByVal d2() As Integer, ByVal d3() As Integer, ByVal d4() As Integer, ByVal d5() As Integer, ByVal d6() As Integer, ByVal d7() As Integer, ByVal d8() As Integer, ByVal d9() As Integer)
         Dim fcol As Integer = 0
-        Dim r, c As Integer
+        Dim c As Integer
         Dim i, j As Integer
         For i = 1 To 19
             For j = 1 To 19
                 fcol = fcol + 1
-                r = fcol
-                Select Case r
+                Select Case fcol
                     Case 1 To 40
                         lsg(i, j) = d1(fcol)
                     Case 41 To 80
