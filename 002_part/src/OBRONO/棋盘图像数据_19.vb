@@ -1,5 +1,4 @@
 Imports 死活题打印.Zx
-Imports 死活题打印.zx.推广
 
 Namespace OBRONO
 ''' <summary>
