@@ -23,42 +23,42 @@ Public Class BD13
 	End Sub
 
 	Public Sub 带回棋盘_13(ByVal lsG(,) As Integer)
-		Dim LsCE(40) As Integer
-		Dim LsJC(40) As Integer
-		Dim LsBD(40) As Integer
-		Dim LsBF(40) As Integer
+		Dim Lsa(40) As Integer
+		Dim Lsb(40) As Integer
+		Dim Lsc(40) As Integer
+		Dim Lsd(40) As Integer
 
 
 		Dim A As New Ulong棋子40()
 		A.IntS = AA(1)
-		A.带回棋子数组40(LsCE)
+		A.带回棋子数组40(Lsa)
 		A.IntS = AA(2)
-		A.带回棋子数组40(LsJC)
+		A.带回棋子数组40(Lsb)
 		A.IntS = AA(3)
-		A.带回棋子数组40(LsBD)
+		A.带回棋子数组40(Lsc)
 		A.IntS = AA(4)
-		A.带回棋子数组40(LsBF)
-		换算成双维数组(lsG, LsCE, LsJC, LsBD, LsBF)
+		A.带回棋子数组40(Lsd)
+		换算成双维数组(lsG, Lsa, Lsb, Lsc, Lsd)
 	End Sub
 
 
 	Sub New(ByVal lsG(,) As Integer)
-		Dim LsCE(40) As Integer
-		Dim LsJC(40) As Integer
-		Dim LsBD(40) As Integer
-		Dim LsBF(40) As Integer
-		换算成单维数组(lsG, LsCE, LsJC, LsBD, LsBF)
+		Dim Lsa(40) As Integer
+		Dim Lsb(40) As Integer
+		Dim Lsc(40) As Integer
+		Dim Lsd(40) As Integer
+		换算成单维数组(lsG, Lsa, Lsb, Lsc, Lsd)
 		Dim A As New Ulong棋子40()
-		A = New Ulong棋子40(LsCE)
+		A = New Ulong棋子40(Lsa)
 		AA(1) = A.IntS
 
-		A = New Ulong棋子40(LsJC)
+		A = New Ulong棋子40(Lsb)
 		AA(2) = A.IntS
 
-		A = New Ulong棋子40(LsBD)
+		A = New Ulong棋子40(Lsc)
 		AA(3) = A.IntS
 
-		A = New Ulong棋子40(LsBF)
+		A = New Ulong棋子40(Lsd)
 		AA(4) = A.IntS
 
 	End Sub

@@ -33,10 +33,10 @@ Public Class BD19
 	End Sub
 
 	Public Sub 带回棋盘_19(ByVal lsG(,) As Integer)
-		Dim LsCE(40) As Integer
-		Dim LsJC(40) As Integer
-		Dim LsBD(40) As Integer
-		Dim LsBF(40) As Integer
+		Dim Lsa(40) As Integer
+		Dim Lsb(40) As Integer
+		Dim Lsc(40) As Integer
+		Dim Lsd(40) As Integer
 		Dim Lse(40) As Integer
 		Dim Lsf(40) As Integer
 		Dim Lsg1(40) As Integer
@@ -45,13 +45,13 @@ Public Class BD19
 
 		Dim A As New Ulong棋子40()
 		A.IntS = AA(1)
-		A.带回棋子数组40(LsCE)
+		A.带回棋子数组40(Lsa)
 		A.IntS = AA(2)
-		A.带回棋子数组40(LsJC)
+		A.带回棋子数组40(Lsb)
 		A.IntS = AA(3)
-		A.带回棋子数组40(LsBD)
+		A.带回棋子数组40(Lsc)
 		A.IntS = AA(4)
-		A.带回棋子数组40(LsBF)
+		A.带回棋子数组40(Lsd)
 		A.IntS = AA(5)
 		A.带回棋子数组40(Lse)
 		A.IntS = AA(6)
@@ -62,7 +62,7 @@ Public Class BD19
 		A.带回棋子数组40(Lsh)
 		A.IntS = AA(9)
 		A.带回棋子数组40(Lsi)
-		换算成双维数组(lsG, LsCE, LsJC, LsBD, LsBF, Lse, Lsf, Lsg1, Lsh, Lsi)
+		换算成双维数组(lsG, Lsa, Lsb, Lsc, Lsd, Lse, Lsf, Lsg1, Lsh, Lsi)
 	End Sub
 
 
@@ -70,27 +70,27 @@ Public Class BD19
 	''' lsG is 1-based to 19 in both dimensions, and each cell must be -1, 0, 1 or 2.
 	''' </summary>
 	Sub New(ByVal lsG(,) As Integer)
-		Dim LsCE(40) As Integer
-		Dim LsJC(40) As Integer
-		Dim LsBD(40) As Integer
-		Dim LsBF(40) As Integer
+		Dim Lsa(40) As Integer
+		Dim Lsb(40) As Integer
+		Dim Lsc(40) As Integer
+		Dim Lsd(40) As Integer
 		Dim Lse(40) As Integer
 		Dim Lsf(40) As Integer
 		Dim Lsg1(40) As Integer
 		Dim Lsh(40) As Integer
 		Dim Lsi(40) As Integer
-		换算成单维数组(lsG, LsCE, LsJC, LsBD, LsBF, Lse, Lsf, Lsg1, Lsh, Lsi)
+		换算成单维数组(lsG, Lsa, Lsb, Lsc, Lsd, Lse, Lsf, Lsg1, Lsh, Lsi)
 		Dim A As New Ulong棋子40()
-		A = New Ulong棋子40(LsCE)
+		A = New Ulong棋子40(Lsa)
 		AA(1) = A.IntS
 
-		A = New Ulong棋子40(LsJC)
+		A = New Ulong棋子40(Lsb)
 		AA(2) = A.IntS
 
-		A = New Ulong棋子40(LsBD)
+		A = New Ulong棋子40(Lsc)
 		AA(3) = A.IntS
 
-		A = New Ulong棋子40(LsBF)
+		A = New Ulong棋子40(Lsd)
 		AA(4) = A.IntS
 		A = New Ulong棋子40(Lse)
 		AA(5) = A.IntS
