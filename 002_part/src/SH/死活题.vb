@@ -440,7 +440,7 @@ Public Class 死活题
     End Sub
 
     Public Sub Back控件用解答(h As Integer, Ga As Integer, ByRef Newgg(,) As Integer)
-        Dim Lseqa, X, Y, Col As Integer
+        Dim HB, X, Y, Col As Integer
         Dim Gg As 棋盘GG
         Gg = New 棋盘GG
         '题g-》Gg
@@ -451,10 +451,10 @@ Public Class 死活题
             Next
         Next
         ' Moves alternate starting with Black: the sign flips to 1 before the first move.
-        Lseqa = -1
+        HB = -1
         For Y = 1 To Ga
-            Lseqa *= -1
-            Gg = Gg.返回下一子后的GG(解答(h).p(Y).X, 解答(h).p(Y).Y, Lseqa)
+            HB *= -1
+            Gg = Gg.返回下一子后的GG(解答(h).p(Y).X, 解答(h).p(Y).Y, HB)
         Next
 
         For X = 1 To 19
@@ -492,7 +492,7 @@ Public Class 死活题
         Dim Sum As Integer
         Dim N, Lxx, lYy As Integer
         Dim GG As New 棋盘GG
-        Dim Lseqa As Integer
+        Dim HB As Integer
         Dim X, Y As Integer
         '题g-》GG
         For X = 1 To 19
@@ -503,12 +503,12 @@ Public Class 死活题
         Next
 
         Sum = 解答(H).Zs
-        Lseqa = -1
+        HB = -1
         ' A move fails if it is off the 13×13 area, on an occupied point, or on a point 棋盘GG
         ' reports as forbidden for that colour. Captures are applied by 返回下一子后的GG before the next
         ' move.
         For N = 1 To Sum
-            Lseqa = -Lseqa
+            HB = -HB
             Lxx = 解答(H).p(N).X
             lYy = 解答(H).p(N).Y
             '有没有出界
@@ -516,8 +516,8 @@ Public Class 死活题
             '有没有子
             If GG.g(Lxx, lYy) <> 0 Then Return False
             '有没有被禁入
-            If GG.is禁入点(Lxx, lYy, Lseqa) Then Return False
-            GG = GG.返回下一子后的GG(Lxx, lYy, Lseqa)
+            If GG.is禁入点(Lxx, lYy, HB) Then Return False
+            GG = GG.返回下一子后的GG(Lxx, lYy, HB)
         Next
         Return True
     End Function
