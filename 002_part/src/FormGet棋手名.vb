@@ -207,16 +207,16 @@ Public Class FormGet棋手名
     ''' CheckedChanged fires for the radio being unchecked as well as the one being checked. 列表
     ''' therefore runs twice per switch, and because it clears first, the final list is the same.
     ''' </summary>
-    Private Sub RadioButton收气技巧_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton收气.CheckedChanged
+    Private Sub RadioButton收气_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton收气.CheckedChanged
 
         列表()
     End Sub
 
-    Private Sub RadioButton一气_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton吃子.CheckedChanged
+    Private Sub RadioButton吃子_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton吃子.CheckedChanged
         列表()
     End Sub
 
-    Private Sub RadioButton吃住技巧_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton基础技巧.CheckedChanged
+    Private Sub RadioButton基础技巧_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton基础技巧.CheckedChanged
         列表()
     End Sub
 

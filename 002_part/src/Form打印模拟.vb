@@ -471,7 +471,7 @@ Partial Public Class Form打印模拟
         PictureBox1.Top = N
     End Sub
     '
-    Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label左边距.Click
+    Private Sub Label左边距_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label左边距.Click
         Dim S As String
         S = InputBox("请输入左边距（" + My左边距.ToString + "）", "俞斌围棋棋谱管理程序")
         ' Cancel, 0 or non-numeric input leaves the margin unchanged, so a margin cannot be set to
@@ -499,7 +499,7 @@ Partial Public Class Form打印模拟
 
     End Sub
 
-    Private Sub Label间_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label横间距.Click
+    Private Sub Label横间距_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label横间距.Click
         Dim S As String
         S = InputBox("请输入图横间距（" + My横间距.ToString + "）", "俞斌围棋棋谱管理程序")
         If Val(S) = 0 Then Exit Sub
