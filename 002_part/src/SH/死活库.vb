@@ -133,7 +133,6 @@ Public Class 死活库
         Next
         Te.Text = "完成！共因重复删除" & Dzs.ToString & "题"
         If Dzs = 0 Then Return 0
-        Dzs = Dzs
         删除_集体(D, Dzs)
         Return Dzs
     End Function
@@ -158,7 +157,6 @@ Public Class 死活库
         Next
         Te.Text = "完成！共因重复删除" & Dzs.ToString & "题"
         If Dzs = 0 Then Return 0
-        Dzs = Dzs
         删除_集体(D, Dzs)
         Return Dzs
     End Function

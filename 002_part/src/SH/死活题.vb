@@ -774,7 +774,7 @@ BB:
         For X = 1 To 19
             For Y = 1 To 19
 
-                Print(2, " " & 题g(X, Y).ToString.ToString & " , ")
+                Print(2, " " & 题g(X, Y).ToString & " , ")
             Next
             Print(2, vbCrLf)
         Next
@@ -795,7 +795,7 @@ BB:
         For X = 1 To 19
             For Y = 1 To 19
 
-                Print(2, " " & Backg(X, Y).ToString.ToString & " , ")
+                Print(2, " " & Backg(X, Y).ToString & " , ")
             Next
             Print(2, vbCrLf)
         Next

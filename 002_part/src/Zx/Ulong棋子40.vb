@@ -33,7 +33,6 @@ Public Class Ulong棋子40
 
 		' Example: cell 1 = 2 and cell 2 = 1, rest 0, gives 2 + 1×3 = 5.
 		IntS = Get压缩2(LsB(1), LsB(2), 3486784401) ' (3 ^ 20)
-		IntS = IntS
 
 	End Sub
 	Public Sub 带回棋子数组40(ByVal d() As Integer)
