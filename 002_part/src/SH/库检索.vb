@@ -34,13 +34,7 @@ Public Class 库检索
 
 	End Sub
 	Public Function Is匹配(ByVal H As Integer, ByVal Nd1 As Integer, ByVal Tx1 As Integer, ByVal Ts1 As Integer) As Boolean
-		Dim A As Integer
-		A = 辅助(H).难度
-		Dim B As Integer
-		B = 辅助(H).题型
-		Dim C As Integer
-		C = 辅助(H).提示
-		Is匹配 = Is匹配(A, B, C, Nd1, Tx1, Ts1)
+		Is匹配 = Is匹配(辅助(H).难度, 辅助(H).题型, 辅助(H).提示, Nd1, Tx1, Ts1)
 	End Function
 	''' <summary>
 	''' A filter of 0 or less matches anything, so 重新生成(0, 0, 0) selects every problem.

@@ -189,12 +189,10 @@ Public Class 死活库
 
     Function Get提示(H As Integer) As Integer
         ' 难度提示 packs two numbers as Y*M + X, e.g. 47 gives hint 47\15 = 3 and 难度j 47 Mod 15 = 2.
-        Dim su As Integer = 解压Y(题J(H).难度提示, 15)
-        Return su
+        Return 解压Y(题J(H).难度提示, 15)
     End Function
     Function Get难度j(H As Integer) As Integer
-        Dim su As Integer = 解压X(题J(H).难度提示, 15)
-        Return su
+        Return 解压X(题J(H).难度提示, 15)
     End Function
     Function Get难度(H As Integer) As Integer
         ' The full difficulty is kept in JD69 (难度提示 holds it reduced to one base-15 digit).
@@ -365,16 +363,12 @@ Public Class 死活库
 
     Function 解压X(Su As ULong, M As ULong) As ULong
 
-        Dim X = Su Mod M
-
-        Return X
+        Return Su Mod M
     End Function
     Function 解压Y(Su As ULong, M As ULong) As ULong
 
 
-        Dim Y = Su \ M
-
-        Return Y
+        Return Su \ M
     End Function
 
 

@@ -879,9 +879,7 @@ BB:
     End Function
 
     Public Sub 存盘加密版(LxK As 死活库, H As Integer)
-        Dim 一 As 字节死活_112
-        一 = Me.MeTo字节()
-        LxK.Put死活字节(H, 一)
+        LxK.Put死活字节(H, Me.MeTo字节())
 
     End Sub
 
