@@ -23,10 +23,8 @@ Partial Public Class Form打印模拟
     '打印
     Private Function Get本页起步题数() As Integer
         ' Page n starts at (n-1)*X*Y+1: page 3 of a 3*4 layout starts at problem 25.
-        Dim N As Integer
         '共几n页
-        N = ((My第n页 - 1) * MyYP.X * MyYP.Y) + 1
-        Get本页起步题数 = N
+        Get本页起步题数 = ((My第n页 - 1) * MyYP.X * MyYP.Y) + 1
     End Function
     Private Sub document_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles My打印机.PrintPage
         Dim Dye As Integer

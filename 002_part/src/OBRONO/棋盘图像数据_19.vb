@@ -215,16 +215,13 @@ Class 棋盘图像数据_19
         Return P2
     End Function
     Public Function 像素PointX加(p As Point, S As Single) As Point
-        Dim P2 As Point = New Point(p.X + 格大小 * S, p.Y)
-        Return P2
+        Return New Point(p.X + 格大小 * S, p.Y)
     End Function
     Public Function 像素PointY加(p As Point, S As Single) As Point
-        Dim P2 As Point = New Point(p.X, p.Y + 格大小 * S)
-        Return P2
+        Return New Point(p.X, p.Y + 格大小 * S)
     End Function
     Public Function 像素PointXY加(p As Point, SX As Single, SY As Single) As Point
-        Dim P2 As Point = New Point(p.X + 格大小 * SX, p.Y + 格大小 * SY)
-        Return P2
+        Return New Point(p.X + 格大小 * SX, p.Y + 格大小 * SY)
     End Function
     Public Function 切割棋盘Point全棋盘Point(p As Point) As Point
         Dim P2 As Point = New Point(1, 1)

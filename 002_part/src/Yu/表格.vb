@@ -32,15 +32,11 @@ Public Class 表格
 
     '返回格子中上左上角的点
     Function GetPoint(Ge As Integer) As Point
-        Dim J As Point
-        J = 单维格To双维格(Ge)
-        Return 由GePTo像数P(J)
+        Return 由GePTo像数P(单维格To双维格(Ge))
     End Function
 
     Function GetGe(P As Point) As Integer
-        Dim J As Point
-        J = 由像数PToGeP(P)
-        Return 双维格To单维格(J)
+        Return 双维格To单维格(由像数PToGeP(P))
 
 
     End Function
@@ -60,15 +56,12 @@ Public Class 表格
             X = 宽格数
             Y = Y - 1
         End If
-        Dim P As New Point(X, Y)
-        Return P
+        Return New Point(X, Y)
     End Function
 
     '把Ge为基数的点转化成像数P的点
     Public Function 由GePTo像数P(P As Point) As Point '把Ge为基数的点转化成像数P的点
-        Dim J As Point
-        J = New Point((P.X - 1) * Get格宽() + Left, Top + (P.Y - 1) * Get格高() + 标题高)
-        Return J
+        Return New Point((P.X - 1) * Get格宽() + Left, Top + (P.Y - 1) * Get格高() + 标题高)
     End Function
 
     '把像数P为基数的点转化成Ge的点
@@ -85,8 +78,7 @@ Public Class 表格
         If X = 1 And (P.X - Left) < 0 Then
             X = 0
         End If
-        Dim J As Point = New Point(X, Y)
-        Return J
+        Return New Point(X, Y)
     End Function
 
     '把像数P点转化成格
