@@ -1178,16 +1178,16 @@ BB:
     End Function
 
     Public Function 返回GG不同子数含镜像(g1(,) As Integer, g2(,) As Integer, Czs As Integer) As Integer
-        Dim a, b As Integer
+        Dim 不同子数, 镜像不同子数 As Integer
 
-        a = 返回比较GG不同子数(g1, g2, Czs)
+        不同子数 = 返回比较GG不同子数(g1, g2, Czs)
 
         '镜像
-        b = 返回GG镜像不同子数(g1, g2, Czs)
+        镜像不同子数 = 返回GG镜像不同子数(g1, g2, Czs)
 
-        If b < a Then Return b
+        If 镜像不同子数 < 不同子数 Then Return 镜像不同子数
 
-        Return a
+        Return 不同子数
     End Function
 
 
