@@ -349,14 +349,14 @@ Partial Public Class Form打印模拟
         Dim W横, H竖 As Integer
         Dim dX, dY As Integer
         Dim ModeT As Integer
-        Dim jsLeft, jsTop As Integer
+        Dim js大小, jsTop As Integer
         Dim MyLeft, MyTop As Integer
         MyLeft = My左边距
         MyTop = My上边距
 
         My参数Zs = 0
         dX = MyLeft : dY = MyTop '起步位置
-        jsTop = 0 : jsLeft = 0
+        jsTop = 0 : js大小 = 0
         H竖 = 0 : W横 = 0
         ModeT = GetMode()
         ' Cell width and height per mode. Mode numbers come from GetMode, and mode 0 leaves both
@@ -384,15 +384,15 @@ Partial Public Class Form打印模拟
 
         End Select
         If Is重算大小 Then
-            jsLeft = 计算最大Size(W横, H竖)
-            Label大小.Text = jsLeft.ToString
+            js大小 = 计算最大Size(W横, H竖)
+            Label大小.Text = js大小.ToString
         Else
-            jsLeft = Val(Label大小.Text)
+            js大小 = Val(Label大小.Text)
         End If
 
 
         ' Odd sizes are rounded up to even, so 23 becomes 24 and a typed 25 prints as 26.
-        If jsLeft Mod 2 = 1 Then jsLeft = jsLeft + 1
+        If js大小 Mod 2 = 1 Then js大小 = js大小 + 1
         Dim jY, jX As Integer
         For jY = 1 To MyYP.Y '竖上下
             For jX = 1 To MyYP.X '横左右
@@ -407,7 +407,7 @@ Partial Public Class Form打印模拟
                 ' at 80 and 430.
                 My参数(My参数Zs).Left = dX + ((jX - 1) * W横)
                 My参数(My参数Zs).Top = dY + ((jY - 1) * H竖)
-                My参数(My参数Zs).大小 = jsLeft
+                My参数(My参数Zs).大小 = js大小
                 My参数(My参数Zs).编号 = My题.GetH(My参数Zs + QB - 1)
 
             Next jX

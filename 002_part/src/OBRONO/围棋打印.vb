@@ -142,21 +142,21 @@ Module 围棋打印
     ''' </summary>
     Public Function 打劫压缩(ByVal J1 As Integer(), ByVal J2 As Integer(), ByVal Jzs As Integer, ByVal BJ(,) As Integer) As Integer
         Dim NewZs As Integer = 0
-        Dim clocked(Jzs) As Boolean
+        Dim Bz(Jzs) As Boolean
         Dim i As Integer, L As Boolean, M, n As Integer
         For i = 1 To Jzs
-            If clocked(i) = False Then
+            If Bz(i) = False Then
                 NewZs = NewZs + 1
                 BJ(NewZs, 0) = J2(i)
                 BJ(NewZs, 1) = J1(i)
-                clocked(i) = True
+                Bz(i) = True
                 M = 1
                 L = False
                 For n = i + 1 To Jzs
-                    If J2(n) = J2(i) And clocked(n) = False Then
+                    If J2(n) = J2(i) And Bz(n) = False Then
                         M = M + 1
                         BJ(NewZs, M) = J1(n)
-                        clocked(n) = True
+                        Bz(n) = True
                     End If
                 Next
             End If
