@@ -101,7 +101,6 @@ Class 棋盘图像数据_19
         For i As Integer = 1 To i2
             Dim X As UInteger = (XX(i) - 1) * 25 * Dd + 左边距
             Dim Y As UInteger = (YY(i) - 1) * 25 * Dd + 上边距
-            Dim p1 As Pen = Pens.Black
             g.FillEllipse(Brushes.Black, X - 3 * Dd, Y - 3 * Dd, 6 * Dd, 6 * Dd)
         Next
     End Sub
@@ -128,7 +127,6 @@ Class 棋盘图像数据_19
         For i As Integer = 1 To i2
             Dim X As UInteger = (XX(i) - 1) * 25 * LineL + Lf
             Dim Y As UInteger = (YY(i) - 1) * 25 * LineL + rf
-            Dim pen1 As Pen = Pens.Black
             g.FillEllipse(Brushes.Black, X - 3 * LineL, Y - 3 * LineL, 6 * LineL, 6 * LineL)
         Next
         ' P1 and P2 lie 0.6 cell outside the window's corner intersections. P1 is clamped so the
@@ -180,7 +178,6 @@ Class 棋盘图像数据_19
                 If i1 <= Dx2 And j <= Dy2 Then
                     Dim X As UInteger = (i1 - 1) * 25 * Dd + 左边距
                     Dim Y As UInteger = (j - 1) * 25 * Dd + 上边距
-                    Dim p1 As Pen = Pens.Black
                     g.FillEllipse(Brushes.Black, X - 3 * Dd, Y - 3 * Dd, 6 * Dd, 6 * Dd)
                 End If
             Next
@@ -246,8 +243,7 @@ Class 棋盘图像数据_19
     End Sub
     Private Sub H白子(Pp As Point, ByRef g As Graphics)
         g.FillEllipse(Brushes.White, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
-        Dim P As Pen = Pens.Black
-        g.DrawEllipse(P, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
+        g.DrawEllipse(Pens.Black, Pp.X, Pp.Y, 格大小 - 1, 格大小 - 1)
     End Sub
     Private Sub H数字(Pp As Point, sz As String, HB As Integer, ByRef g As Graphics)
 
