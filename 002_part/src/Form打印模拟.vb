@@ -23,10 +23,8 @@ Partial Public Class Form打印模拟
     '打印
     Private Function Get本页起步题数() As Integer
         ' Page n starts at (n-1)*X*Y+1: page 3 of a 3*4 layout starts at problem 25.
-        Dim N As Integer
         '共几n页
-        N = ((My第n页 - 1) * MyYP.X * MyYP.Y) + 1
-        Get本页起步题数 = N
+        Get本页起步题数 = ((My第n页 - 1) * MyYP.X * MyYP.Y) + 1
     End Function
     Private Sub document_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles My打印机.PrintPage
         Dim Dye As Integer
@@ -351,14 +349,14 @@ Partial Public Class Form打印模拟
         Dim W横, H竖 As Integer
         Dim dX, dY As Integer
         Dim ModeT As Integer
-        Dim jsLeft, jsTop As Integer
+        Dim js大小, jsTop As Integer
         Dim MyLeft, MyTop As Integer
         MyLeft = My左边距
         MyTop = My上边距
 
         My参数Zs = 0
         dX = MyLeft : dY = MyTop '起步位置
-        jsTop = 0 : jsLeft = 0
+        jsTop = 0 : js大小 = 0
         H竖 = 0 : W横 = 0
         ModeT = GetMode()
         ' Cell width and height per mode. Mode numbers come from GetMode, and mode 0 leaves both
@@ -386,15 +384,15 @@ Partial Public Class Form打印模拟
 
         End Select
         If Is重算大小 Then
-            jsLeft = 计算最大Size(W横, H竖)
-            Label大小.Text = jsLeft.ToString
+            js大小 = 计算最大Size(W横, H竖)
+            Label大小.Text = js大小.ToString
         Else
-            jsLeft = Val(Label大小.Text)
+            js大小 = Val(Label大小.Text)
         End If
 
 
         ' Odd sizes are rounded up to even, so 23 becomes 24 and a typed 25 prints as 26.
-        If jsLeft Mod 2 = 1 Then jsLeft = jsLeft + 1
+        If js大小 Mod 2 = 1 Then js大小 = js大小 + 1
         Dim jY, jX As Integer
         For jY = 1 To MyYP.Y '竖上下
             For jX = 1 To MyYP.X '横左右
@@ -409,7 +407,7 @@ Partial Public Class Form打印模拟
                 ' at 80 and 430.
                 My参数(My参数Zs).Left = dX + ((jX - 1) * W横)
                 My参数(My参数Zs).Top = dY + ((jY - 1) * H竖)
-                My参数(My参数Zs).大小 = jsLeft
+                My参数(My参数Zs).大小 = js大小
                 My参数(My参数Zs).编号 = My题.GetH(My参数Zs + QB - 1)
 
             Next jX
@@ -471,7 +469,7 @@ Partial Public Class Form打印模拟
         PictureBox1.Top = N
     End Sub
     '
-    Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label左边距.Click
+    Private Sub Label左边距_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label左边距.Click
         Dim S As String
         S = InputBox("请输入左边距（" + My左边距.ToString + "）", "俞斌围棋棋谱管理程序")
         ' Cancel, 0 or non-numeric input leaves the margin unchanged, so a margin cannot be set to
@@ -499,7 +497,7 @@ Partial Public Class Form打印模拟
 
     End Sub
 
-    Private Sub Label间_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label横间距.Click
+    Private Sub Label横间距_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label横间距.Click
         Dim S As String
         S = InputBox("请输入图横间距（" + My横间距.ToString + "）", "俞斌围棋棋谱管理程序")
         If Val(S) = 0 Then Exit Sub
