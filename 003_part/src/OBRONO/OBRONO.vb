@@ -1,5 +1,3 @@
-Imports 围棋题目.YFile.FClass
-
 Namespace OBRONO
 Public Class 棋盘GG_N路
     Public g(AMain.MyQj.棋盘Size, AMain.MyQj.棋盘Size) As Integer
