@@ -1,5 +1,4 @@
 Imports 围棋题目.Yu.YuClass
-Imports 围棋题目.SH
 Imports 围棋题目.OBRONO
 
 Public Class Form演示

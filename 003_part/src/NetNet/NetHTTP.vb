@@ -1,5 +1,4 @@
 Option Strict Off
-Imports 围棋题目.Yu
 
 Namespace NetNet
 Module NetHTTP

@@ -1,5 +1,4 @@
 Imports 围棋题目.Tu.图片处理
-Imports System.Math
 
 Namespace OBRONO
 Partial Friend Class F棋盘

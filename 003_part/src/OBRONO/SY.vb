@@ -1,6 +1,4 @@
 Option Explicit On
-Imports System.Windows.Forms
-Imports 围棋题目.Yu.Int集
 
 Namespace OBRONO
 Module 围棋公用

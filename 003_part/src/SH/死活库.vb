@@ -1,4 +1,3 @@
-Imports 围棋题目.NetNet
 Imports 围棋题目.Yu
 Namespace SH
 Public Class 死活库

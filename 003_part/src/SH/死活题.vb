@@ -1,6 +1,4 @@
-Imports 围棋题目.Zx
 Imports 围棋题目.OBRONO
-Imports 围棋题目.SH
 
 
 

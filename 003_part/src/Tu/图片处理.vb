@@ -1,7 +1,3 @@
-Imports System.Drawing.Bitmap
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Graphics
-
 Namespace Tu
 Module 图片处理
 
