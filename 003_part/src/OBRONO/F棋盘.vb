@@ -185,7 +185,7 @@ Partial Friend Class F棋盘
         Dim 棋盘线比例 As Single = (GetZsize - XXgg * 2) / s / 25
 
 
-        Dim K As New Pen(Color.Black, CSng(Jin))
+        Dim K As New Pen(Color.Black, Jin)
         For mXG = 1 To 棋盘大小
             GLocal.DrawLine(K, XXgg, ((mXG - 1) * 25 * 棋盘线比例 + YYgg), (25 * s * 棋盘线比例 + XXgg), ((mXG - 1) * 25 * 棋盘线比例 + YYgg))
         Next
@@ -193,7 +193,7 @@ Partial Friend Class F棋盘
             GLocal.DrawLine(K, ((mYG - 1) * 25 * 棋盘线比例 + XXgg), YYgg, ((mYG - 1) * 25 * 棋盘线比例 + XXgg), s * 25 * 棋盘线比例 + YYgg)
         Next
         If Ge > 40 Then Jin = Jin * 1.25
-        K = New Pen(Color.Black, 2 * CSng(Jin))
+        K = New Pen(Color.Black, 2 * Jin)
         GLocal.DrawRectangle(K, XXgg, YYgg, s * 25 * 棋盘线比例, s * 25 * 棋盘线比例)
         Dim aXG(20), aYG(20) As Integer
         NCW = 围棋公用.带回星位(aXG, aYG, 棋盘大小)
@@ -400,11 +400,11 @@ Partial Friend Class F棋盘
             ' For example, Ge=40 gives a 1.5 px outline.
             mm = Ge / 80 + 1
 
-            G.FillEllipse(Brushes.Black, CInt(TP.X) + 0, CInt(TP.Y) + 0, Ge - 1, Ge - 1)
+            G.FillEllipse(Brushes.Black, TP.X + 0, TP.Y + 0, Ge - 1, Ge - 1)
 
-            Dim K As New Pen(Color.White, CSng(mm))
+            Dim K As New Pen(Color.White, mm)
             '  挨着棋盘的边线
-            G.DrawEllipse(K, CInt(TP.X), CInt(TP.Y), Ge - 1, Ge - 1)
+            G.DrawEllipse(K, TP.X, TP.Y, Ge - 1, Ge - 1)
         End If
     End Sub
     Sub H白子(ByVal p As Point, ByVal G As Graphics)
@@ -420,11 +420,11 @@ Partial Friend Class F棋盘
 
             mm = Ge / 80 + 1
 
-            G.FillEllipse(Brushes.White, CInt(TP.X) + 0, CInt(TP.Y) + 0, Ge - 1, Ge - 1)
+            G.FillEllipse(Brushes.White, TP.X + 0, TP.Y + 0, Ge - 1, Ge - 1)
 
-            Dim K As New Pen(Color.Black, CSng(mm))
+            Dim K As New Pen(Color.Black, mm)
             '  挨着棋盘的边线
-            G.DrawEllipse(K, CInt(TP.X), CInt(TP.Y), Ge - 1, Ge - 1)
+            G.DrawEllipse(K, TP.X, TP.Y, Ge - 1, Ge - 1)
         End If
     End Sub
     Sub H数字(ByVal P As Point, ByVal SZ As String, ByVal HB As Integer, ByRef g As Graphics)
@@ -635,15 +635,15 @@ Partial Friend Class F棋盘
                 ZL(0).X = PJ.X * 2 : ZL(0).Y = PJ.Y * 5 : ZL(1).X = PJ.X * 4 : ZL(1).Y = PJ.Y * 7 : ZL(2).X = PJ.X * 4.5 : ZL(2).Y = PJ.Y * 7
                 ZL(3).X = PJ.X * 2.5 : ZL(3).Y = PJ.Y * 4.5
                 For s As Integer = 0 To 3
-                    ZL(s).X = CInt(TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
-                    ZL(s).Y = CInt(TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
+                    ZL(s).X = TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
+                    ZL(s).Y = TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
                 Next
                 g.FillPolygon(B, ZL)
                 ZL(0).X = PJ.X * 4.0 : ZL(0).Y = PJ.Y * 6.5 : ZL(1).X = PJ.X * 4.5 : ZL(1).Y = PJ.Y * 7 : ZL(2).X = PJ.X * 7.5 : ZL(2).Y = PJ.Y * 2.5
                 ZL(3).X = PJ.X * 7 : ZL(3).Y = PJ.Y * 2
                 For s As Integer = 0 To 3
-                    ZL(s).X = CInt(TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
-                    ZL(s).Y = CInt(TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
+                    ZL(s).X = TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
+                    ZL(s).Y = TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
                 Next
                 g.FillPolygon(B, ZL)
 
@@ -758,9 +758,9 @@ Partial Friend Class F棋盘
 
         ' -1..-26 map to "A".."Z" (1+64=65 is "A"). -27..-52 map to "a".."z" (27+70=97 is "a").
         If A >= -26 Then
-            ZZ = CChar(Chr(Math.Abs(A) + 64))
+            ZZ = Chr(Math.Abs(A) + 64)
         Else
-            ZZ = CChar(Chr(Math.Abs(A) + 70))
+            ZZ = Chr(Math.Abs(A) + 70)
         End If
         If is图形棋盘 Then
             Select Case AMain.MyQjMr.ABC彩色

@@ -805,7 +805,7 @@ Public Class 死活题
         Print(2, "1, 1,13 ,13" & vbCrLf)
         For I = 1 To 19
             For J = 1 To 19
-                Print(2, " " & 题g(I, J).ToString.ToString & " , ")
+                Print(2, " " & 题g(I, J).ToString & " , ")
             Next J
             Print(2, vbCrLf)
         Next I

@@ -221,7 +221,7 @@ Module 棋盘数据压缩
         Dim plusmax As ULong = 9223372036854775808UL
         If B = Long.MinValue Then Return plusmax
         If B < 0 Then
-            Return CType(B * -1 + plusmax, Decimal)
+            Return B * -1 + plusmax
         Else
             Return CType(B, ULong)
 
