@@ -50,9 +50,7 @@ Partial Public Class Form死活题输入
             Dim i As Integer
             i = Val(Words)
             If i < 1 Then Exit Sub
-            Dim j As Integer
-            j = MyQj.当前死活库.Z总数
-            If i > j Then Exit Sub
+            If i > MyQj.当前死活库.Z总数 Then Exit Sub
             ' A problem that is already stored (number <= Z总数) is deleted before the insert, so it
             ' is not kept twice.
             If MyQj.当前题存储号 <= MyQj.当前死活库.Z总数 Then MyQj.当前死活库.删除一题(MyQj.当前题存储号)
@@ -97,8 +95,7 @@ Partial Public Class Form死活题输入
         Else
             iI = My终点.X - My起点.X + 1
         End If
-        Dim i As Integer = Yu.全局变量Screen.Y * 0.85 / iI
-        Return i
+        Return Yu.全局变量Screen.Y * 0.85 / iI
     End Function
     ''' <summary>
     ''' Shows 1..13 (BD13 stores 13x13). The board sits right of centre, the tools in the column left
@@ -206,9 +203,7 @@ Partial Public Class Form死活题输入
 
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         Dim Mypoint As New Point
-        Dim myPoint2 As Point
-        myPoint2 = MyQP.切割像素Point全像素Point(New Point(e.X, e.Y))
-        Mypoint = MyQP.像素PointTo棋盘Point(myPoint2)
+        Mypoint = MyQP.像素PointTo棋盘Point(MyQP.切割像素Point全像素Point(New Point(e.X, e.Y)))
         ' The right button or state 0 always removes a stone, whatever colour is selected.
         If e.Button = Windows.Forms.MouseButtons.Right Or My棋子状态 = 0 Then
             If MyQj.当前死活题.题g(Mypoint.X, Mypoint.Y) = 0 Then Exit Sub
@@ -431,8 +426,7 @@ Partial Public Class Form死活题输入
                     Yu.GetMsg("检测到第" & i.ToString & "题有错误,请修订！", 0)
                     MyQj.当前题存储号 = i
                     MyQj.当前死活题 = New 围棋题目.SH.死活题(MyQj.当前死活库.题J(MyQj.当前题存储号))
-                    Dim [iS] As String = MyQj.当前死活题.自我检查()
-                    Yu.GetMsg("错误类型：" & [iS], 0)
+                    Yu.GetMsg("错误类型：" & MyQj.当前死活题.自我检查(), 0)
                     由全局死活题初始()
                     Exit Sub
                 End If

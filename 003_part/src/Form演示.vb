@@ -166,7 +166,6 @@ Public Class Form演示
         播放失败()
     End Sub
     Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
-        Dim Mypoint As Point
         Dim i As Integer
 
         ' Mode 4 means an animation is playing. Mode 2 or 3 means it has finished, and the next
@@ -183,11 +182,7 @@ Public Class Form演示
 
         End If
 
-        Mypoint = New Point
-
-
-        Mypoint = MyQP.切割像素Point全像素Point(New Point(e.X, e.Y))
-        Dim P0 = MyQP.像素PointTo棋盘Point(Mypoint)
+        Dim P0 = MyQP.像素PointTo棋盘Point(MyQP.切割像素Point全像素Point(New Point(e.X, e.Y)))
 
 
         ' Clicks on occupied points are ignored.
@@ -243,7 +238,6 @@ Public Class Form演示
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim PIC As Bitmap
-        Dim My目录 As String
         Dim g As Graphics
         MyZz = MyZz + 1
         ' MyZz starts at -1, so frames 0 to 9 play: ten frames at 200 ms each.
@@ -255,8 +249,7 @@ Public Class Form演示
             Dim 旧图 As Image = PictureBox1.Image
             PictureBox1.Image = MyPic备份.Clone
             g = Graphics.FromImage(PictureBox1.Image)
-            My目录 = AMain.MyQjF.胜利动画目录文件名 & MyZz.ToString & ".png"
-            PIC = New Bitmap(My目录)
+            PIC = New Bitmap(AMain.MyQjF.胜利动画目录文件名 & MyZz.ToString & ".png")
             g.DrawImage(PIC, New Rectangle(CInt((PictureBox1.Width - PIC.Width) * 0.5), CInt((PictureBox1.Height - PIC.Height) * 0.5), PIC.Width, PIC.Height), New Rectangle(0, 0, PIC.Width, PIC.Height), GraphicsUnit.Pixel)
             g.Dispose() : PIC.Dispose() : 旧图.Dispose()
             PictureBox1.Refresh()
@@ -266,7 +259,6 @@ Public Class Form演示
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         Dim PIC As Bitmap
-        Dim My目录 As String
         Dim g As Graphics
         MyZz = MyZz + 1
         ' Frames 0 to 5 play.
@@ -278,8 +270,7 @@ Public Class Form演示
             Dim 旧图 As Image = PictureBox1.Image
             PictureBox1.Image = MyPic备份.Clone
             g = Graphics.FromImage(PictureBox1.Image)
-            My目录 = AMain.MyQjF.失败动画目录文件名 & MyZz.ToString & ".png"
-            PIC = New Bitmap(My目录)
+            PIC = New Bitmap(AMain.MyQjF.失败动画目录文件名 & MyZz.ToString & ".png")
 
             g.DrawImage(PIC, New Rectangle(CInt((PictureBox1.Width - PIC.Width) * 0.5), CInt((PictureBox1.Height - PIC.Height) * 0.5), PIC.Width, PIC.Height), New Rectangle(0, 0, PIC.Width, PIC.Height), GraphicsUnit.Pixel)
             g.Dispose() : PIC.Dispose() : 旧图.Dispose()
