@@ -77,8 +77,7 @@ Class F劫
         Return New Point(1, 1) With {.X = (p.X - 1) * Ge + Left - Ge / 2.0F, .Y = (p.Y - 1) * Ge + Top - Ge / 2.0F}
     End Function
     Public Function 切割棋盘Point全棋盘Point(p As Point) As Point
-        Dim ppp As Point = New Point(p.X, p.Y + StartH - 1)
-        Return ppp
+        Return New Point(p.X, p.Y + StartH - 1)
     End Function
     Public Function 切割像素PointTo全像素Point(p As Point) As Point
         Return New Point(1, 1) With {.X = p.X, .Y = p.Y + (StartH - 1) * Ge}

@@ -793,16 +793,13 @@ Partial Friend Class F棋盘
     End Sub
 
     Function 像素PointX加(ByVal p As Point, ByVal S As Single) As Point
-        Dim TP As Point = New Point(p.X + Ge * S, p.Y)
-        Return TP
+        Return New Point(p.X + Ge * S, p.Y)
     End Function
     Function 像素PointY加(ByVal p As Point, ByVal S As Single) As Point
-        Dim TP As Point = New Point(p.X, p.Y + Ge * S)
-        Return TP
+        Return New Point(p.X, p.Y + Ge * S)
     End Function
     Function 像素PointXY加(ByVal p As Point, ByVal SX As Single, ByVal SY As Single) As Point
-        Dim TP As Point = New Point(p.X + Ge * SX, p.Y + Ge * SY)
-        Return TP
+        Return New Point(p.X + Ge * SX, p.Y + Ge * SY)
     End Function
 
     Public Function GetZsize() As Integer

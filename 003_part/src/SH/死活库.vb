@@ -176,12 +176,10 @@ Public Class 死活库
     End Function
 
     Public Function 申请下载() As Byte()
-        Dim B() As Byte
         Dim B2() As Byte
         B2 = 申请前缀(2, 0)
 
-        B = 围棋题目.NetNet.NetHTTP.请求(B2)
-        Return B
+        Return 围棋题目.NetNet.NetHTTP.请求(B2)
 
     End Function
     Public Function MetoByte() As Byte()

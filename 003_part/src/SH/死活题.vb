@@ -102,7 +102,7 @@ Public Class 死活题
 #Region " SGF格式导入"
     '仅仅导入SGF格式的题目,不导入解答! 
     Public Sub SGF格式导入题目(ByVal Fi As String)
-        Dim I1, K1 As String
+        Dim I1 As String
         Dim S1, dcSgfI2 As String
         '------ tx的读变量
         Dim dcSgfI1 As Integer   '解析sgf文件,用到的变量!   是传递到dcSgf()函数
@@ -129,8 +129,7 @@ Public Class 死活题
             ' AB[aa][bb], comes back as "". The previous name is reused, so every stone in a
             ' multi-value AB or AW list is placed.
             If S1 = "" Then S1 = I1
-            K1 = S1
-            Select Case K1
+            Select Case S1
 
                 Case "AB"
                     ' SGF letters map to board numbers by character code minus 96, so "a" is 1 and
@@ -1072,9 +1071,7 @@ Public Class 死活题
     Public Function 匹配解答(ByVal str As 围棋题目.OBRONO.纯棋串) As Integer
         Dim Zsi2 As Integer = str.Zs
         For i As Integer = 1 To AMain.MyQj.当前死活题.解答zs
-            Dim sub2 As 围棋题目.OBRONO.纯棋串
-            sub2 = 解答(i).返回减手数棋串(Zsi2)
-            If sub2.isSame(str) = True Then Return i
+            If 解答(i).返回减手数棋串(Zsi2).isSame(str) = True Then Return i
         Next
         Return 0
     End Function

@@ -11,8 +11,7 @@ Public Class 串集
         StrArr(串zs) = S
     End Sub
     Function 添加No重复(ByVal S As String) As Boolean
-        Dim X As Integer = IsHave(S)
-        If X > 0 Then Return False
+        If IsHave(S) > 0 Then Return False
         添加(S)
         Return True
     End Function
@@ -100,13 +99,11 @@ Public Class 串集
         串zs = 0
         If Not YFile.FClass.IsFileOk(F) Then Exit Sub
         Dim Fr As Integer
-        Dim str1 As String = ""
         Fr = FreeFile()
         FileOpen(Fr, F, OpenMode.Input)
         Do Until EOF(Fr)
             ' One item a line, as 存盘 writes them; commas stay inside the item.
-            str1 = LineInput(Fr)
-            添加(str1)
+            添加(LineInput(Fr))
         Loop
         FileClose(Fr)
     End Sub
