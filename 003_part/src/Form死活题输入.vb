@@ -89,13 +89,13 @@ Partial Public Class Form死活题输入
     ''' </summary>
     Private Function 自动确定棋子像素() As Integer
         '计算屏幕合适棋子
-        Dim iI As Integer
+        Dim 长边点数 As Integer
         If My终点.Y - My起点.Y > My终点.X - My起点.X Then
-            iI = My终点.Y - My起点.Y + 1
+            长边点数 = My终点.Y - My起点.Y + 1
         Else
-            iI = My终点.X - My起点.X + 1
+            长边点数 = My终点.X - My起点.X + 1
         End If
-        Return Yu.全局变量Screen.Y * 0.85 / iI
+        Return Yu.全局变量Screen.Y * 0.85 / 长边点数
     End Function
     ''' <summary>
     ''' Shows 1..13 (BD13 stores 13x13). The board sits right of centre, the tools in the column left
@@ -254,8 +254,8 @@ Partial Public Class Form死活题输入
         End Select
     End Sub
     Private Sub 改变鼠标()
-        Dim Point大小 As New Bitmap(32, 32)
-        Dim GG As Graphics = Graphics.FromImage(Point大小)
+        Dim 光标图 As New Bitmap(32, 32)
+        Dim GG As Graphics = Graphics.FromImage(光标图)
         Dim ii As IntPtr
         Dim ss As Integer
         ss = My棋子状态
@@ -263,21 +263,21 @@ Partial Public Class Form死活题输入
             Case 0
                 Me.PictureBox1.Cursor = Cursors.No
             Case Else
-                Dim mysiez As Integer
+                Dim 光标子大小 As Integer
                 ' The cursor bitmap is 32x32, so the stone is drawn at 24 or 22 pixels and placed
                 ' at board point (1,1).
                 If MySize > (32) Then
-                    mysiez = 24
+                    光标子大小 = 24
                 Else
-                    mysiez = 22
+                    光标子大小 = 22
                 End If
-                Dim MyQPxx As New OBRONO.F棋盘(mysiez, 19)
+                Dim MyQPxx As New OBRONO.F棋盘(光标子大小, 19)
                 MyQPxx.画一子(New Point(1, 1), GG, ss)
-                ii = Point大小.GetHicon
+                ii = 光标图.GetHicon
                 Dim selectedCursor As New System.Windows.Forms.Cursor(ii)
                 Me.PictureBox1.Cursor = selectedCursor
         End Select
-        GG.Dispose() : Point大小.Dispose()
+        GG.Dispose() : 光标图.Dispose()
     End Sub
     Private Sub ToolStripButton白子_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton白子.Click
         My棋子状态 = -100

@@ -24,17 +24,17 @@ Public Class Form演示
     Private My退出终点 As Point
 
     Private Function 自动确定棋子像素() As Integer
-        Dim a As Integer
+        Dim 长边点数 As Integer
 
         If My终点.Y - My起点.Y > My终点.X - My起点.X Then
-            a = My终点.Y - My起点.Y + 1
+            长边点数 = My终点.Y - My起点.Y + 1
         Else
-            a = My终点.X - My起点.X + 1
+            长边点数 = My终点.X - My起点.X + 1
         End If
 
         ' Sizes a stone so the longer side of the area fills 85% of the screen height. With 9
         ' points and a screen height of 1080, that is 1080 * 0.85 / 9 = 102.
-        Return 全局变量Screen.Y * 0.85 / a
+        Return 全局变量Screen.Y * 0.85 / 长边点数
     End Function
     ''' <summary>
     ''' Fills the screen like the editor and shows the problem's own area, from 1 to its 自动判别大小.
