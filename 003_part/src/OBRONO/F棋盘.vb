@@ -727,7 +727,7 @@ Partial Friend Class F棋盘
         g.DrawString(S, ZT, SB, New RectangleF(TP.X + ZK * 0.3, TP.Y + ZK * 3, Ge, Ge))
     End Sub
 
-    Private Sub 请空某个的棋盘线(ByVal pp As Point, ByRef g As Graphics)
+    Private Sub 清空某个的棋盘线(ByVal pp As Point, ByRef g As Graphics)
         If Not is图形棋盘 Then
             g.FillRectangle(Brushes.White, New RectangleF(pp.X + Ge * 0.1, pp.Y + Ge * 0.1, Ge * 0.8, Ge * 0.8))
         Else
@@ -746,7 +746,7 @@ Partial Friend Class F棋盘
 
         If Not AMain.MyQjMr.默认Is含线 Then
             '请空该子的四条线
-            请空某个的棋盘线(TP, g)
+            清空某个的棋盘线(TP, g)
         End If
 
         Dim ZZ As Char
@@ -873,7 +873,7 @@ Partial Friend Class F棋盘
             If Ls < -100 And Ls > -120 Then
                 Dim n1 As Point = 智能计算p(P)
                 If Not AMain.MyQjMr.默认Is含线 Then
-                    请空某个的棋盘线(n1, G)
+                    清空某个的棋盘线(n1, G)
                 End If
 
                 If is图形棋盘 Then

@@ -24,18 +24,18 @@ Public Class 串集
         Return 串zs
     End Function
     Sub 删除(ByVal H As Integer)
-        Dim Int1(串zs) As String
+        Dim StrArr1(串zs) As String
         Dim Z As Integer = 0
         Dim I As Integer
         For I = 1 To 串zs
             If I <> H Then
                 Z += 1
-                Int1(Z) = StrArr(I)
+                StrArr1(Z) = StrArr(I)
             End If
         Next
         串zs = 0
         For I = 1 To Z
-            StrArr(I) = Int1(I)
+            StrArr(I) = StrArr1(I)
         Next
         串zs = Z
         ReDim Preserve StrArr(串zs + 1)
@@ -56,11 +56,11 @@ Public Class 串集
     Function Get排序_H() As Int集
         Dim S1 As New Int集
         If 串zs = 0 Then Return S1
-        Dim r() As String
-        ReDim r(串zs)
+        Dim PY() As String
+        ReDim PY(串zs)
         Dim I, J As Integer
         For I = 1 To 串zs
-            r(I) = 汉字串转拼音(StrArr(I))
+            PY(I) = 汉字串转拼音(StrArr(I))
         Next
         Dim Zm As String
         Dim sz As Integer
@@ -71,7 +71,7 @@ Public Class 串集
         For J = 1 To 串zs
             For I = 1 To 串zs
                 If xh(I) = -1 Then Continue For
-                Zm = UCase(r(I))
+                Zm = UCase(PY(I))
                 sz = 0
                 ' The key is first*700 + second*26 + third, with A as 0. 700 exceeds 26*26, so the
                 ' first letter always dominates. "BA" gives 700 and "ABC" gives 28. Letters past
