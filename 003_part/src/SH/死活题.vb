@@ -858,9 +858,7 @@ Public Class 死活题
     End Function
 
     Public Sub 存盘加密版(ByVal LxK As 死活库, ByVal H As Integer)  '因动系列，加密状态的存盘函数
-        Dim BB As 字节死活_103
-        BB = MeTo字节()
-        LxK.Put死活字节(H, BB)
+        LxK.Put死活字节(H, MeTo字节())
 
     End Sub
 
@@ -1201,8 +1199,7 @@ Public Class 死活题
     End Function
 
     Public Function 全局库从H题开始查找相似题(ByVal H As Integer) As Integer
-        Dim T1 As Integer = AMain.MyQj.当前死活库.Z总数
-        For TempT0 As Integer = H To T1
+        For TempT0 As Integer = H To AMain.MyQj.当前死活库.Z总数
             ' The problem stored under the current number is skipped. 0 means that no match was
             ' found from H to the last problem.
             If TempT0 <> AMain.MyQj.当前题存储号 Then
