@@ -1,5 +1,4 @@
 Imports 围棋题目.Tu.图片处理
-Imports System.Math
 
 Namespace OBRONO
 Partial Friend Class F棋盘
@@ -186,7 +185,7 @@ Partial Friend Class F棋盘
         Dim 棋盘线比例 As Single = (GetZsize - XXgg * 2) / s / 25
 
 
-        Dim K As New Pen(Color.Black, CSng(Jin))
+        Dim K As New Pen(Color.Black, Jin)
         For mXG = 1 To 棋盘大小
             GLocal.DrawLine(K, XXgg, ((mXG - 1) * 25 * 棋盘线比例 + YYgg), (25 * s * 棋盘线比例 + XXgg), ((mXG - 1) * 25 * 棋盘线比例 + YYgg))
         Next
@@ -194,7 +193,7 @@ Partial Friend Class F棋盘
             GLocal.DrawLine(K, ((mYG - 1) * 25 * 棋盘线比例 + XXgg), YYgg, ((mYG - 1) * 25 * 棋盘线比例 + XXgg), s * 25 * 棋盘线比例 + YYgg)
         Next
         If Ge > 40 Then Jin = Jin * 1.25
-        K = New Pen(Color.Black, 2 * CSng(Jin))
+        K = New Pen(Color.Black, 2 * Jin)
         GLocal.DrawRectangle(K, XXgg, YYgg, s * 25 * 棋盘线比例, s * 25 * 棋盘线比例)
         Dim aXG(20), aYG(20) As Integer
         NCW = 围棋公用.带回星位(aXG, aYG, 棋盘大小)
@@ -401,11 +400,11 @@ Partial Friend Class F棋盘
             ' For example, Ge=40 gives a 1.5 px outline.
             mm = Ge / 80 + 1
 
-            G.FillEllipse(Brushes.Black, CInt(TP.X) + 0, CInt(TP.Y) + 0, Ge - 1, Ge - 1)
+            G.FillEllipse(Brushes.Black, TP.X + 0, TP.Y + 0, Ge - 1, Ge - 1)
 
-            Dim K As New Pen(Color.White, CSng(mm))
+            Dim K As New Pen(Color.White, mm)
             '  挨着棋盘的边线
-            G.DrawEllipse(K, CInt(TP.X), CInt(TP.Y), Ge - 1, Ge - 1)
+            G.DrawEllipse(K, TP.X, TP.Y, Ge - 1, Ge - 1)
         End If
     End Sub
     Sub H白子(ByVal p As Point, ByVal G As Graphics)
@@ -421,11 +420,11 @@ Partial Friend Class F棋盘
 
             mm = Ge / 80 + 1
 
-            G.FillEllipse(Brushes.White, CInt(TP.X) + 0, CInt(TP.Y) + 0, Ge - 1, Ge - 1)
+            G.FillEllipse(Brushes.White, TP.X + 0, TP.Y + 0, Ge - 1, Ge - 1)
 
-            Dim K As New Pen(Color.Black, CSng(mm))
+            Dim K As New Pen(Color.Black, mm)
             '  挨着棋盘的边线
-            G.DrawEllipse(K, CInt(TP.X), CInt(TP.Y), Ge - 1, Ge - 1)
+            G.DrawEllipse(K, TP.X, TP.Y, Ge - 1, Ge - 1)
         End If
     End Sub
     Sub H数字(ByVal P As Point, ByVal SZ As String, ByVal HB As Integer, ByRef g As Graphics)
@@ -636,15 +635,15 @@ Partial Friend Class F棋盘
                 ZL(0).X = PJ.X * 2 : ZL(0).Y = PJ.Y * 5 : ZL(1).X = PJ.X * 4 : ZL(1).Y = PJ.Y * 7 : ZL(2).X = PJ.X * 4.5 : ZL(2).Y = PJ.Y * 7
                 ZL(3).X = PJ.X * 2.5 : ZL(3).Y = PJ.Y * 4.5
                 For s As Integer = 0 To 3
-                    ZL(s).X = CInt(TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
-                    ZL(s).Y = CInt(TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
+                    ZL(s).X = TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
+                    ZL(s).Y = TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
                 Next
                 g.FillPolygon(B, ZL)
                 ZL(0).X = PJ.X * 4.0 : ZL(0).Y = PJ.Y * 6.5 : ZL(1).X = PJ.X * 4.5 : ZL(1).Y = PJ.Y * 7 : ZL(2).X = PJ.X * 7.5 : ZL(2).Y = PJ.Y * 2.5
                 ZL(3).X = PJ.X * 7 : ZL(3).Y = PJ.Y * 2
                 For s As Integer = 0 To 3
-                    ZL(s).X = CInt(TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
-                    ZL(s).Y = CInt(TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2)
+                    ZL(s).X = TP.X + ZL(s).X - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
+                    ZL(s).Y = TP.Y + ZL(s).Y - CInt(AMain.MyQjMr.符号字体大小 * 0.05 * Ge) \ 2
                 Next
                 g.FillPolygon(B, ZL)
 
@@ -728,7 +727,7 @@ Partial Friend Class F棋盘
         g.DrawString(S, ZT, SB, New RectangleF(TP.X + ZK * 0.3, TP.Y + ZK * 3, Ge, Ge))
     End Sub
 
-    Private Sub 请空某个的棋盘线(ByVal pp As Point, ByRef g As Graphics)
+    Private Sub 清空某个的棋盘线(ByVal pp As Point, ByRef g As Graphics)
         If Not is图形棋盘 Then
             g.FillRectangle(Brushes.White, New RectangleF(pp.X + Ge * 0.1, pp.Y + Ge * 0.1, Ge * 0.8, Ge * 0.8))
         Else
@@ -747,7 +746,7 @@ Partial Friend Class F棋盘
 
         If Not AMain.MyQjMr.默认Is含线 Then
             '请空该子的四条线
-            请空某个的棋盘线(TP, g)
+            清空某个的棋盘线(TP, g)
         End If
 
         Dim ZZ As Char
@@ -759,9 +758,9 @@ Partial Friend Class F棋盘
 
         ' -1..-26 map to "A".."Z" (1+64=65 is "A"). -27..-52 map to "a".."z" (27+70=97 is "a").
         If A >= -26 Then
-            ZZ = CChar(Chr(Math.Abs(A) + 64))
+            ZZ = Chr(Math.Abs(A) + 64)
         Else
-            ZZ = CChar(Chr(Math.Abs(A) + 70))
+            ZZ = Chr(Math.Abs(A) + 70)
         End If
         If is图形棋盘 Then
             Select Case AMain.MyQjMr.ABC彩色
@@ -794,16 +793,13 @@ Partial Friend Class F棋盘
     End Sub
 
     Function 像素PointX加(ByVal p As Point, ByVal S As Single) As Point
-        Dim TP As Point = New Point(p.X + Ge * S, p.Y)
-        Return TP
+        Return New Point(p.X + Ge * S, p.Y)
     End Function
     Function 像素PointY加(ByVal p As Point, ByVal S As Single) As Point
-        Dim TP As Point = New Point(p.X, p.Y + Ge * S)
-        Return TP
+        Return New Point(p.X, p.Y + Ge * S)
     End Function
     Function 像素PointXY加(ByVal p As Point, ByVal SX As Single, ByVal SY As Single) As Point
-        Dim TP As Point = New Point(p.X + Ge * SX, p.Y + Ge * SY)
-        Return TP
+        Return New Point(p.X + Ge * SX, p.Y + Ge * SY)
     End Function
 
     Public Function GetZsize() As Integer
@@ -877,7 +873,7 @@ Partial Friend Class F棋盘
             If Ls < -100 And Ls > -120 Then
                 Dim n1 As Point = 智能计算p(P)
                 If Not AMain.MyQjMr.默认Is含线 Then
-                    请空某个的棋盘线(n1, G)
+                    清空某个的棋盘线(n1, G)
                 End If
 
                 If is图形棋盘 Then

@@ -1,6 +1,4 @@
-Imports 围棋题目.Zx
 Imports 围棋题目.OBRONO
-Imports 围棋题目.SH
 
 
 
@@ -104,7 +102,7 @@ Public Class 死活题
 #Region " SGF格式导入"
     '仅仅导入SGF格式的题目,不导入解答! 
     Public Sub SGF格式导入题目(ByVal Fi As String)
-        Dim I1, K1 As String
+        Dim I1 As String
         Dim S1, dcSgfI2 As String
         '------ tx的读变量
         Dim dcSgfI1 As Integer   '解析sgf文件,用到的变量!   是传递到dcSgf()函数
@@ -131,8 +129,7 @@ Public Class 死活题
             ' AB[aa][bb], comes back as "". The previous name is reused, so every stone in a
             ' multi-value AB or AW list is placed.
             If S1 = "" Then S1 = I1
-            K1 = S1
-            Select Case K1
+            Select Case S1
 
                 Case "AB"
                     ' SGF letters map to board numbers by character code minus 96, so "a" is 1 and
@@ -807,7 +804,7 @@ Public Class 死活题
         Print(2, "1, 1,13 ,13" & vbCrLf)
         For I = 1 To 19
             For J = 1 To 19
-                Print(2, " " & 题g(I, J).ToString.ToString & " , ")
+                Print(2, " " & 题g(I, J).ToString & " , ")
             Next J
             Print(2, vbCrLf)
         Next I
@@ -861,9 +858,7 @@ Public Class 死活题
     End Function
 
     Public Sub 存盘加密版(ByVal LxK As 死活库, ByVal H As Integer)  '因动系列，加密状态的存盘函数
-        Dim BB As 字节死活_103
-        BB = MeTo字节()
-        LxK.Put死活字节(H, BB)
+        LxK.Put死活字节(H, MeTo字节())
 
     End Sub
 
@@ -1074,9 +1069,7 @@ Public Class 死活题
     Public Function 匹配解答(ByVal str As 围棋题目.OBRONO.纯棋串) As Integer
         Dim Zsi2 As Integer = str.Zs
         For i As Integer = 1 To AMain.MyQj.当前死活题.解答zs
-            Dim sub2 As 围棋题目.OBRONO.纯棋串
-            sub2 = 解答(i).返回减手数棋串(Zsi2)
-            If sub2.isSame(str) = True Then Return i
+            If 解答(i).返回减手数棋串(Zsi2).isSame(str) = True Then Return i
         Next
         Return 0
     End Function
@@ -1206,8 +1199,7 @@ Public Class 死活题
     End Function
 
     Public Function 全局库从H题开始查找相似题(ByVal H As Integer) As Integer
-        Dim T1 As Integer = AMain.MyQj.当前死活库.Z总数
-        For TempT0 As Integer = H To T1
+        For TempT0 As Integer = H To AMain.MyQj.当前死活库.Z总数
             ' The problem stored under the current number is skipped. 0 means that no match was
             ' found from H to the last problem.
             If TempT0 <> AMain.MyQj.当前题存储号 Then
